@@ -1,0 +1,37 @@
+using Microsoft.VisualBasic.ApplicationServices;
+using System;
+using System.CodeDom.Compiler;
+using System.ComponentModel;
+using System.Diagnostics;
+using System.Runtime.CompilerServices;
+using System.Windows.Forms;
+
+[EditorBrowsable(EditorBrowsableState.Never)]
+[GeneratedCode("MyTemplate", "11.0.0.0")]
+internal sealed class MyApplication : WindowsFormsApplicationBase
+{
+    [DebuggerStepThrough]
+    public MyApplication() : base(AuthenticationMode.Windows)
+    {
+        this.IsSingleInstance = false;
+        this.EnableVisualStyles = true;
+        this.SaveMySettingsOnExit = true;
+        this.ShutdownStyle = ShutdownMode.AfterMainFormCloses;
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
+    [EditorBrowsable(EditorBrowsableState.Advanced)]
+    [DebuggerHidden]
+    [STAThread]
+    internal static void Start(string[] Args)
+    {
+        System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(WindowsFormsApplicationBase.UseCompatibleTextRendering);
+        AppServices.Application.Run(Args);
+    }
+
+    [DebuggerStepThrough]
+    protected override void OnCreateMainForm()
+    {
+        this.MainForm = (Form)AppServices.Forms.MainFormInstance;
+    }
+}

@@ -1,0 +1,14 @@
+using System.CodeDom.Compiler;
+using System.ComponentModel;
+using System.Diagnostics;
+
+[GeneratedCode("MyTemplate", "11.0.0.0")]
+[EditorBrowsable(EditorBrowsableState.Never)]
+internal sealed class MyComputer : Microsoft.VisualBasic.Devices.Computer
+{
+    [EditorBrowsable(EditorBrowsableState.Never)]
+    [DebuggerHidden]
+    public MyComputer()
+    {
+    }
+}
