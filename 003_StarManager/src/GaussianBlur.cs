@@ -108,7 +108,7 @@ namespace StarManager
             uint wh = (uint)(gaussWidth / 2);
             int pixelOffset;
             int colorPlanes = dstImg.ColorPlanes;
-            RawImage newImg = new RawImage(roi.Width, roi.Height);
+            RawImage newImg = new RawImage(roi.Width, roi.Height, colorPlanes);
             if (newImg == null)
             {
                 return null;

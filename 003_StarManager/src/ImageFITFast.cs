@@ -514,9 +514,9 @@ namespace StarManager
                 if (header != null)
                     if (header.Count != 0)
                     {
-                        data_len = header.Count * 80;
+                        data_len = (int)inputStream.Position;
 
-                        if (IndexOfHeader("END") > 0 && IndexOfHeader("NAXIS1") > 0 && IndexOfHeader("NAXIS1") > 0)
+                        if (IndexOfHeader("END") > 0 && IndexOfHeader("NAXIS1") > 0 && IndexOfHeader("NAXIS2") > 0)
                         {
                             int width = (int)header[IndexOfHeader("NAXIS1")].value;
                             int height = (int)header[IndexOfHeader("NAXIS2")].value;
@@ -563,7 +563,7 @@ namespace StarManager
                             Aval = new byte[bitPerPixel];
                             image.SetImageSum(0, 0);
                             image.SetImageMean(0, 0);
-                            image.SetImageMin(255, 0);
+                            image.SetImageMin(float.MaxValue, 0);
                             image.SetImageMax(0, 0);
 
                             avg = 0;
@@ -599,7 +599,9 @@ namespace StarManager
                                     else
                                         if (bitPerPixel == 4)
                                     {
-                                        pixelval = (int)reader.ReadInt32();
+                                        Aval = reader.ReadBytes(4);
+                                        Array.Reverse(Aval);
+                                        pixelval = (int)header[IndexOfHeader("BITPIX")].value < 0 ? BitConverter.ToSingle(Aval, 0) : BitConverter.ToInt32(Aval, 0);
                                     }
                                     else
                                     {
@@ -631,9 +633,8 @@ namespace StarManager
             }
             catch (Exception e)
             {
-                string st = e.Message;
-
-                resultado = true;
+                LastError = e.Message;
+                resultado = false;
             }
             reader.Close();
             inputStream.Close();
@@ -714,7 +715,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
  
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
 
@@ -735,7 +737,7 @@ namespace StarManager
 
                 data_len += overshot;
 
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
                 avg = 0;
 
                 for (y = 0; y < image.Height; y++)
@@ -759,10 +761,10 @@ namespace StarManager
 
                 avg = avg / (image.Height * image.Width);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -792,7 +794,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
             ms = new MemoryStream();
 
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
@@ -814,7 +817,7 @@ namespace StarManager
 
                 data_len += overshot;
 
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
                 avg = 0;
 
                 for (y = 0; y < image.Height; y++)
@@ -841,10 +844,10 @@ namespace StarManager
 
                 avg = avg / (image.Height * image.Width);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -878,7 +881,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
 
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
 
@@ -899,7 +903,7 @@ namespace StarManager
 
                 data_len += overshot;
 
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 for (y = 0; y < image.Height; y++)
                 {
@@ -915,10 +919,10 @@ namespace StarManager
                     }
                 }
                 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -948,7 +952,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
             ms = new MemoryStream();
 
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
@@ -969,7 +974,7 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 for (y = 0; y < image.Height; y++)
                 {
@@ -987,10 +992,10 @@ namespace StarManager
                 ms.Seek(0, SeekOrigin.Begin);
                 ms.CopyTo(writer.BaseStream);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -1023,7 +1028,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
 
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
             writer = new BinaryWriter(outputstream);
@@ -1042,14 +1048,14 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 writer.Write(data, 0, image.Width * image.Height * 2);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -1080,7 +1086,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
 
             ms = new MemoryStream();
 
@@ -1101,14 +1108,14 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                ms.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) ms.WriteByte(32);
 
                 ms.Write(data, 0, image.Width * image.Height * 2);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (int x = 0; x < rowfill; x++)
-                    ms.WriteByte(32);
+                    ms.WriteByte(0);
 
                 ms.Seek(0, SeekOrigin.Begin);
                 ms.CopyTo(writer.BaseStream);
@@ -1276,7 +1283,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
 
             outputstream = File.Open(path, FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
 
@@ -1297,7 +1305,7 @@ namespace StarManager
 
                 data_len += overshot;
 
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 for (y = 0; y < image.Height; y++)
                 {
@@ -1316,10 +1324,10 @@ namespace StarManager
                     }
                 }
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -1350,7 +1358,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
             IntPtr unmanagedPointer = System.Runtime.InteropServices.Marshal.AllocHGlobal(image.Width * image.Height * 2);
             buf = (byte*)unmanagedPointer.ToPointer();
             avg = 0;
@@ -1386,14 +1395,14 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 uus.CopyTo(writer.BaseStream);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {
@@ -1431,7 +1440,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
             IntPtr unmanagedPointer = System.Runtime.InteropServices.Marshal.AllocHGlobal(image.Width * image.Height * 2);
             buf = (byte*)unmanagedPointer.ToPointer();
             avg = 0;
@@ -1468,14 +1478,14 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                ms.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) ms.WriteByte(32);
                 
 
                 uus.CopyTo(ms);
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    ms.WriteByte(32);
+                    ms.WriteByte(0);
 
                 ms.Seek(0, SeekOrigin.Begin);
                 ms.CopyTo(writer.BaseStream);
@@ -1517,7 +1527,8 @@ namespace StarManager
             if (header == null)
                 InitHeader();
 
-            header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
+            if (IndexOfHeader("END") < 0)
+                header.Add(new FITheaderItem("END", typeof(string), string.Empty, string.Empty));
             IntPtr unmanagedPointer = System.Runtime.InteropServices.Marshal.AllocHGlobal(image.Width * image.Height * 2);
             buf = (byte*)unmanagedPointer.ToPointer();
             avg = 0;
@@ -1553,14 +1564,14 @@ namespace StarManager
                     overshot = (2880 - overshot);
 
                 data_len += overshot;
-                outputstream.Seek(data_len, SeekOrigin.Begin);
+                for (int p = 0; p < overshot; p++) writer.Write((byte)32);
 
                 uus.CopyTo(writer.BaseStream);
 
-                rowfill = 2880 - ((image.Width * image.Height * 2) % 2880);
+                rowfill = (2880 - ((image.Width * image.Height * 2) % 2880)) % 2880;
 
                 for (y = 0; y < rowfill; y++)
-                    writer.Write(' ');
+                    writer.Write((byte)0);
             }
             catch (Exception)
             {

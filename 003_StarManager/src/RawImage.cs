@@ -140,7 +140,7 @@ namespace StarManager
             {
                 img.m_Sum[i] = 0;
                 img.m_Mean[i] = 0;
-                img.m_Min[i] = 255;
+                img.m_Min[i] = float.MaxValue;
                 img.m_Max[i] = 0;
             }
             float imgsum2 = 0f;
@@ -358,7 +358,7 @@ namespace StarManager
             {
                 m_Sum[i] = 0;
                 m_Mean[i] = 0;
-                m_Min[i] = 255;
+                m_Min[i] = float.MaxValue;
                 m_Max[i] = 0;
             }
             float imgsum2 = 0f;
@@ -399,7 +399,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
             
             float d;
@@ -448,7 +448,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
             
             float d;
@@ -495,7 +495,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -542,7 +542,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -589,7 +589,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -636,7 +636,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -678,7 +678,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -720,7 +720,7 @@ namespace StarManager
             m_Data = new float[m_Length];
             m_Sum[0] = 0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
 
             float d;
@@ -776,7 +776,7 @@ namespace StarManager
             {
                 m_Sum[i] =0;
                 m_Mean[i] = 0;
-                m_Min[i] = 255;
+                m_Min[i] = float.MaxValue;
                 m_Max[i] = 0;
             }
             float imgsum2 = 0f;
@@ -1259,8 +1259,8 @@ namespace StarManager
                         
             for(j=0; j< m_ColorPlanes; ++j)
             {
-                m_Min[j] = 1000;
-                m_Max[j] = -1000;
+                m_Min[j] = float.MaxValue;
+                m_Max[j] = float.MinValue;
                 imgsum2[j] = 0;
                 m_Sum[j] = 0;
             }

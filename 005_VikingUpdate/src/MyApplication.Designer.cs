@@ -6,6 +6,8 @@ using System.Diagnostics;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
+namespace VikingUpdate.My
+{
 [EditorBrowsable(EditorBrowsableState.Never)]
 [GeneratedCode("MyTemplate", "11.0.0.0")]
 internal sealed class MyApplication : WindowsFormsApplicationBase
@@ -23,15 +25,16 @@ internal sealed class MyApplication : WindowsFormsApplicationBase
     [EditorBrowsable(EditorBrowsableState.Advanced)]
     [DebuggerHidden]
     [STAThread]
-    internal static void Start(string[] Args)
+    internal static void Main(string[] Args)
     {
         System.Windows.Forms.Application.SetCompatibleTextRenderingDefault(WindowsFormsApplicationBase.UseCompatibleTextRendering);
-        AppServices.Application.Run(Args);
+        MyProject.Application.Run(Args);
     }
 
     [DebuggerStepThrough]
     protected override void OnCreateMainForm()
     {
-        this.MainForm = (Form)AppServices.Forms.MainFormInstance;
+        this.MainForm = MyProject.Forms.Form1;
     }
+}
 }

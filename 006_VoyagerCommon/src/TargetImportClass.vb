@@ -226,7 +226,7 @@ Public Class TargetImportClass
         Catch ex As Exception
             ' On any failure an empty array is returned, so the caller's elem(0) throws and the
             ' row counts as failed.
-            Return New List(Of String).ToArray
+            Return New String() {}
         End Try
     End Function
 

@@ -2,6 +2,7 @@ using System;
 using System.Windows.Forms;
 using System.Net;
 using System.IO;
+using System.Configuration;
 using System.Runtime.CompilerServices;
 using ICSharpCode.SharpZipLib.Zip;
 using VoyagerCommon.Utility;
@@ -15,7 +16,7 @@ namespace VikingUpdate
          this.Load += Form1_Load;
          this.InitializeComponent();
       }
-		public const string WEB_LINK_UPDATE_ROOT = "http://www.update-host.example/viking/";
+		public static string WEB_LINK_UPDATE_ROOT = ConfigurationManager.AppSettings["WEB_LINK_UPDATE_ROOT"] ?? "http://www.update-host.example/viking/";
 		public const int PACKET_SIZE = 8192;
 
 		public string VersioneAttuale;
@@ -82,6 +83,7 @@ namespace VikingUpdate
 			  while (!(TotSizeRead >= wResp.ContentLength))
 			  {
 				 PacketSize = reader.Read(buffer, TotSizeRead, PACKET_SIZE);
+				 if (PacketSize == 0) break;
 				 TotSizeRead += PacketSize;
 				 this.pbLib.Value += PacketSize;
 				 Application.DoEvents();
@@ -119,12 +121,12 @@ namespace VikingUpdate
 			  //Uso la libreria esterna per scompattare
 
 			  var ZipFileSC = new FastZip();
-			  ZipFileSC.ExtractZip(this.ZipFileName, Directory.GetCurrentDirectory() + "\\temp", "");
+			  ZipFileSC.ExtractZip(this.ZipFileName, Path.Combine(Directory.GetCurrentDirectory(), "temp"), "");
 
 			  this.ScrivoEcho("File Update locally..");
 
 			  //Prendo la cartella di esecuzione del Viking mettendo le modifiche
-			  string VikingPath = Directory.GetCurrentDirectory().Replace("\\update", "");
+			  string VikingPath = Directory.GetParent(Directory.GetCurrentDirectory()).FullName;
 			  this.ScrivoEcho("Scrivo Update in Directory " + VikingPath);
 
 			  string[] NewVersionFile;
@@ -135,7 +137,7 @@ namespace VikingUpdate
 
 			  foreach (string filename in NewVersionFile)
 			  {
-				 File.Copy(filename, VikingPath + "\\" + new FileInfo(filename).Name, true);
+				 File.Copy(filename, Path.Combine(VikingPath, new FileInfo(filename).Name), true);
 				 this.pb.Value++;
 				 File.Delete(filename);
 				 Application.DoEvents();

@@ -11,8 +11,8 @@ Public Class Version
         Me.JSONString = "ve"
     End Sub
 
-    Public Overrides Function GetTipoEvento() As VoyagerCommon.IEvento._TipoEvento
-        Return VoyagerCommon.IEvento._TipoEvento.VERSION
+    Public Overrides Function GetTipoEvento() As IEvento._TipoEvento
+        Return IEvento._TipoEvento.VERSION
     End Function
 
     Public Overrides Function ToString() As String

@@ -1,0 +1,4 @@
+Friend Class SystemPages
+    Public Const ITA As String = "ITA"
+    Public Const INFINITO As String = "∞"
+End Class

@@ -1,0 +1,5 @@
+''' <summary>
+''' Type of the unused field dg.ajf.
+''' </summary>
+Friend Class az
+End Class
