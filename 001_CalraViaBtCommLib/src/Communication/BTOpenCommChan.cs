@@ -44,7 +44,7 @@ namespace CalraVia.BtCommLib.Communication
 
         /// <summary>
         /// Interval is in milliseconds, so a keep-alive fires every 20 seconds once connect
-        /// succeeds; the timer is never stopped here.
+        /// succeeds, until disconnect stops it.
         /// </summary>
         System.Timers.Timer keepalive = new System.Timers.Timer(20000);
 
@@ -141,6 +141,7 @@ namespace CalraVia.BtCommLib.Communication
         /// </summary>
         public override void disconnect()
         {
+            keepalive.Stop();
             m_comLink.disconnect();
             m_monLink.disconnect();
             

@@ -89,6 +89,12 @@ namespace CalraVia.BtCommLib.Communication
                             logger.Debug("getAFrame frame available: " + ret);
                         }
                     }
+                    else
+                    {
+                        // Zero bytes: the gateway closed the socket, so no frame will come.
+                        ret = null;
+                        break;
+                    }
                 } while (!frameAvailable);
             }
             catch (System.IO.IOException e1)

@@ -69,8 +69,8 @@ namespace CalraVia.BtCommLib.Communication
         public delegate void monFrameEveDlg(object openRawFrame);
 
         /// <summary>
-        /// Both events are invoked without a null check, so each needs a handler before a MON
-        /// connect.
+        /// monFrameEve is invoked without a null check, so it needs a handler before a MON
+        /// connect; monChanDownEve may have none.
         /// </summary>
         public event monChanDownEveDlg monChanDownEve;
         public event monFrameEveDlg monFrameEve;
@@ -85,7 +85,7 @@ namespace CalraVia.BtCommLib.Communication
             {
                 logger.Debug(String.Format("Channel: {0} is DOWN !", this.m_chanMode));
                 m_conSts = false;
-                monChanDownEve();
+                monChanDownEve?.Invoke();
             }
             else
             {
