@@ -156,7 +156,7 @@ namespace StarManager
             {
                 newImage.sumVal[i] = 0;
                 newImage.aveVal[i] = 0;
-                newImage.minVal[i] = 255;
+                newImage.minVal[i] = float.MaxValue;
                 newImage.maxVal[i] = 0;
             }
 
@@ -478,7 +478,7 @@ namespace StarManager
             sumVal[0] = 0;
             aveVal[0] = 0;
             maxVal[0] = 0;
-            minVal[0] = 255;
+            minVal[0] = float.MaxValue;
 
             float sqr = 0;
             float val;
@@ -531,7 +531,7 @@ namespace StarManager
                 sumVal[i] = 0;
                 aveVal[i] = 0;
                 maxVal[i] = 0;
-                minVal[i] = 255;
+                minVal[i] = float.MaxValue;
             }
 
             float sqr = 0;
@@ -1085,8 +1085,8 @@ namespace StarManager
             float[] sqr = new float[colorPlanes];
             for (k = 0; k < colorPlanes; k++)
             {
-                minVal[k] = 1000;
-                maxVal[k] = -1000;
+                minVal[k] = float.MaxValue;
+                maxVal[k] = float.MinValue;
                 sqr[k] = 0;
                 sumVal[k]=0;
             }
