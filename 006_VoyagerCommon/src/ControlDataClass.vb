@@ -338,7 +338,7 @@ Public Class ControlDataSet
             If _temperatura = Double.MinValue Then
                 _temperatura = ControlDataClass.ERROR_VALUE
             End If
-            If _posizione = Double.MaxValue Then
+            If _posizione = Int32.MaxValue Then
                 _posizione = ControlDataClass.ERROR_VALUE
             End If
             ' Temperature is kept to one decimal. Position is stored exactly as passed.

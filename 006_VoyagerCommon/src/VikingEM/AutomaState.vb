@@ -61,6 +61,7 @@ Namespace VikingEM
                 uscita = CType(Automa(i), UscitaAutomazione)
                 ' Here the state goes out as its numeric enum value, not as the name ToString
                 ' prints.
+                If i > 1 Then sb.Append(","c)
                 sb.Append("""" & i.ToString & """:" & CInt(uscita.Valore))
             Next
 

@@ -36,6 +36,7 @@ Namespace VikingEM
 
             Dim sb As StringBuilder = New StringBuilder
             For idx As Integer = 1 To DACNumber
+                If idx > 1 Then sb.Append(","c)
                 sb.Append("""D" & idx.ToString & """:" & DAC(idx - 1).ToString)
             Next
             s = s.Replace("<DATA>", sb.ToString)

@@ -38,6 +38,7 @@ Namespace VikingEM
             Dim sb As StringBuilder = New StringBuilder
             For idx As Integer = 1 To InAnaNumber
                 ' Keys use the "In" prefix, the same one InDigState uses.
+                If idx > 1 Then sb.Append(","c)
                 sb.Append("""In" & idx.ToString & """:" & InAna(idx - 1).ToString)
             Next
             s = s.Replace("<DATA>", sb.ToString)

@@ -38,6 +38,7 @@ Namespace VikingEM
             For idx As Integer = 1 To InDigNumber
                 ' IIf returns Object, and concatenation turns it into "1" or "0". Both branches
                 ' are constants, so evaluating both is harmless.
+                If idx > 1 Then sb.Append(","c)
                 sb.Append("""In" & idx.ToString & """:" & IIf(InDig(idx - 1), 1, 0))
             Next
             s = s.Replace("<DATA>", sb.ToString)

@@ -41,6 +41,7 @@ Namespace VikingEM
             Dim sb As StringBuilder = New StringBuilder
             For idx As Integer = 1 To OutNumber
                 ' Each output is sent as 1 or 0 under the key O plus its number.
+                If idx > 1 Then sb.Append(","c)
                 sb.Append("""O" & idx.ToString & """:" & IIf(Out(idx - 1), 1, 0))
             Next
             s = s.Replace("<DATA>", sb.ToString)

@@ -36,6 +36,7 @@ Namespace VikingEM
 
             Dim sb As StringBuilder = New StringBuilder
             For idx As Integer = 1 To PWMNumber
+                If idx > 1 Then sb.Append(","c)
                 sb.Append("""P" & idx.ToString & """:" & PWM(idx - 1).ToString)
             Next
             s = s.Replace("<DATA>", sb.ToString)

@@ -6,7 +6,7 @@ Public Class UserEvent
 
     Sub New()
         MyBase.New()
-        Me.JSONString = "ue"
+        Me.JSONString = "{""Event"": ""UserEvent"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"",""Inst"": <INST>,""Code"": ""<code>""}"
     End Sub
 
     Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

@@ -8,7 +8,7 @@ Public Class Version
 
     Sub New()
         MyBase.New()
-        Me.JSONString = "ve"
+        Me.JSONString = "{""Event"": ""Version"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"",""Inst"": <INST>,""VIKVersion"": ""<v>"",""VIKSubver"": ""<sv>"",""MsgVersion"": ""<mv>""}"
     End Sub
 
     Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

@@ -154,10 +154,9 @@ Namespace VikingEM
                             ' also includes the standard fields, so it is only a loose bound: a
                             ' packet with 8 keys passes with any count up to 8.
                             If (.OutNumber > JObj.Count) Then Throw New Exception("Decodifica DataPacket JSON Viking - Numero elementi non valido: " + JSONString)
-                            ' ReDim takes the upper bound, not the length. With OutNumber = 4 the
-                            ' array has five slots (0 to 4); the loop fills 0 to 3, and slot 4
-                            ' keeps its default False.
-                            ReDim .Out(.OutNumber)
+                            ' ReDim takes the upper bound, not the length: OutNumber slots are 0
+                            ' to OutNumber - 1.
+                            ReDim .Out(.OutNumber - 1)
 
                             For idx As Integer = 1 To .OutNumber
                                 ' Hashtable returns Nothing for a missing key instead of throwing,
@@ -186,9 +185,8 @@ Namespace VikingEM
 
                             .InDigNumber = JObj.Item(df(-164570726))
                             If (.InDigNumber > JObj.Count) Then Throw New Exception("Decodifica DataPacket JSON Viking - Numero elementi non valido: " + JSONString)
-                            ' Same upper-bound rule as the outputs: InDigNumber + 1 slots, and the
-                            ' last slot stays False.
-                            ReDim .InDig(.InDigNumber)
+                            ' Same upper-bound rule as the outputs: InDigNumber slots.
+                            ReDim .InDig(.InDigNumber - 1)
 
                             For idx As Integer = 1 To .InDigNumber
                                 .InDig(idx - 1) = IIf(JObj.Item(df(-164562690) & idx) = df(-164587488), True, False)
@@ -215,9 +213,9 @@ Namespace VikingEM
 
                             .InAnaNumber = JObj.Item(df(-164570508))
                             If (.InAnaNumber > JObj.Count) Then Throw New Exception("Decodifica DataPacket JSON Viking - Numero elementi non valido: " + JSONString)
-                            ' The array gets InAnaNumber + 1 slots. Values are stored as read from
+                            ' The array gets InAnaNumber slots. Values are stored as read from
                             ' the JSON, with no conversion here.
-                            ReDim .InAna(.InAnaNumber)
+                            ReDim .InAna(.InAnaNumber - 1)
 
                             For idx As Integer = 1 To .InAnaNumber
                                 .InAna(idx - 1) = JObj.Item(df(-164562710) & idx)
@@ -243,9 +241,8 @@ Namespace VikingEM
 
                             .PWMNumber = JObj.Item(df(-164570281))
                             If (.PWMNumber > JObj.Count) Then Throw New Exception("Decodifica DataPacket JSON Viking - Numero elementi non valido: " + JSONString)
-                            ' The array gets PWMNumber + 1 slots. The loop fills indices 0 to
-                            ' PWMNumber - 1.
-                            ReDim .PWM(.PWMNumber)
+                            ' The array gets PWMNumber slots, indices 0 to PWMNumber - 1.
+                            ReDim .PWM(.PWMNumber - 1)
 
                             For idx As Integer = 1 To .PWMNumber
                                 .PWM(idx - 1) = JObj.Item(df(-164570297) & idx)
@@ -271,9 +268,8 @@ Namespace VikingEM
 
                             .DACNumber = JObj.Item(df(-164570119))
                             If (.DACNumber > JObj.Count) Then Throw New Exception("Decodifica DataPacket JSON Viking - Numero elementi non valido: " + JSONString)
-                            ' The array gets DACNumber + 1 slots. The loop fills indices 0 to
-                            ' DACNumber - 1.
-                            ReDim .DAC(.DACNumber)
+                            ' The array gets DACNumber slots, indices 0 to DACNumber - 1.
+                            ReDim .DAC(.DACNumber - 1)
 
                             For idx As Integer = 1 To .DACNumber
                                 .DAC(idx - 1) = JObj.Item(df(-164570135) & idx)

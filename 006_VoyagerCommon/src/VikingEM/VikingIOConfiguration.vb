@@ -10,7 +10,7 @@ Public Class VikingIOConfiguration
     Public Conf As VikingIOConfigurationData
 
     Public Sub New()
-        Me.JSONString = ""
+        Me.JSONString = "{""Event"": ""VikingIOConfiguration"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"",""Inst"": <INST>,,""PARAM"":,}"
     End Sub
 
     Public Overrides Function GetTipoEvento() As IEvento._TipoEvento
@@ -251,8 +251,8 @@ Public Class VikingIOConfiguration
     End Function
 
     Public Overrides Function GetJSONEvent() As String
-        ' String.Replace returns the standard event unchanged if it does not contain the exact
-        ' text ,"PARAM":, so the configuration would then be missing from the output.
+        ' The template's ,"PARAM":, (after the comma that ends the standard fields) gives way to
+        ' the configuration members.
         Return Me.GetStandardJSONEvent.Replace(",""PARAM"":,", Me.ConfToJson)
 
     End Function
