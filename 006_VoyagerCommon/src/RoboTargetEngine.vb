@@ -528,13 +528,13 @@ Public Class RoboTargetEngine
       End If
 
       ' Status, Note and Name each appear twice in this column list, and the reads below look
-      ' them up by name. Reordering or renaming these columns can change which table a field is
-      ' read from.
+      ' them up by name, so the base sequence's Name is read under its own alias. Reordering or
+      ' renaming these columns can change which table a field is read from.
       sb.Append("SELECT DBTarget.RefGuid,DBTarget.RefGuidSet,DBTarget.RefGuidBaseSequence,DBTarget.TargetName,DBTarget.RAJ2000,DBTarget.DECJ2000,DBTarget.PA," _
                 & "DBTarget.Status,DBTarget.StatusOp,DBTarget.Priority,DBTarget.Note,DBTarget.DateCreation,DBTarget.C_Mask,DBTarget.C_AltMin,")
       sb.Append("DBTarget.C_SqmMin,DBTarget.C_HAStart,DBTarget.C_HAEnd,DBTarget.C_DateStart,DBTarget.C_DateEnd,DBTarget.C_TimeStart,DBTarget.C_TimeEnd,")
       sb.Append("DBTarget.C_MoonDown,DBTarget.C_MoonPhaseMin,DBTarget.C_MoonPhaseMax,DBTarget.C_MoonDistanceDegree,DBTarget.C_HFDMeanLimit," _
-                & "DBTarget.C_MaxTimeForDay,DBTarget.C_AirmassMin, DBTarget.C_AirmassMax,DBSet.Status,DBSet.Note,DBSet.Name,DBBaseSequence.Name,DBBaseSequence.ProfileName ")
+                & "DBTarget.C_MaxTimeForDay,DBTarget.C_AirmassMin, DBTarget.C_AirmassMax,DBSet.Status,DBSet.Note,DBSet.Name,DBBaseSequence.Name AS BaseSequenceName,DBBaseSequence.ProfileName ")
       sb.Append("FROM DBTarget LEFT JOIN DBSet ON DBTarget.RefGuidSet = DBSet.RefGuid ")
       sb.Append("LEFT JOIN DBBaseSequence ON DBTarget.RefGuidBaseSequence = DBBaseSequence.RefGuid ")
 
@@ -578,8 +578,8 @@ Public Class RoboTargetEngine
           If sqliteReader.IsDBNull(sqliteReader.GetOrdinal("Name")) = False Then
             tmp.SetName = CType(sqliteReader("Name"), String)
           End If
-          If sqliteReader.IsDBNull(sqliteReader.GetOrdinal("DBBaseSequence.Name")) = False Then
-            tmp.BaseSequenceName = CType(sqliteReader("DBBaseSequence.Name"), String)
+          If sqliteReader.IsDBNull(sqliteReader.GetOrdinal("BaseSequenceName")) = False Then
+            tmp.BaseSequenceName = CType(sqliteReader("BaseSequenceName"), String)
           End If
           If sqliteReader.IsDBNull(sqliteReader.GetOrdinal("ProfileName")) = False Then
             tmp.ProfileName = CType(sqliteReader("ProfileName"), String)
@@ -1023,6 +1023,7 @@ Public Class RoboTargetEngine
       sb.Append(",C_MoonPhaseMin=" & dati.C_MoonPhaseMin)
       sb.Append(",C_MoonPhaseMax=" & dati.C_MoonPhaseMax)
       sb.Append(",C_MoonDistanceDegree=" & NormalizeSQLDouble(dati.C_MoonDistanceDegree))
+      sb.Append(",C_HFDMeanLimit=@C_HFDMeanLimit")
       sb.Append(",C_MaxTimeForDay=" & NormalizeSQLDouble(dati.C_MaxTimeForDay))
       sb.Append(",C_AirmassMin=" & NormalizeSQLDouble(dati.C_AirmassMin))
       sb.Append(",C_AirmassMax=" & NormalizeSQLDouble(dati.C_AirmassMax))
@@ -1031,6 +1032,7 @@ Public Class RoboTargetEngine
 
 
       command = New SQLite.SQLiteCommand(sb.ToString, conn)
+      command.Parameters.AddWithValue("@C_HFDMeanLimit", dati.C_HFDMeanLimit)
       command.ExecuteNonQuery()
       command.Dispose()
 
@@ -1087,6 +1089,7 @@ Public Class RoboTargetEngine
       sb.Append("C_MoonPhaseMin,")
       sb.Append("C_MoonPhaseMax,")
       sb.Append("C_MoonDistanceDegree,")
+      sb.Append("C_HFDMeanLimit,")
       sb.Append("C_MaxTimeForDay,")
       sb.Append("C_AirmassMin,")
       sb.Append("C_AirmassMax")
@@ -1116,6 +1119,7 @@ Public Class RoboTargetEngine
       sb.Append("," & dati.C_MoonPhaseMin)
       sb.Append("," & dati.C_MoonPhaseMax)
       sb.Append("," & NormalizeSQLDouble(dati.C_MoonDistanceDegree))
+      sb.Append(",@C_HFDMeanLimit")
       sb.Append("," & dati.C_MaxTimeForDay)
       sb.Append("," & NormalizeSQLDouble(dati.C_AirmassMin))
       sb.Append("," & NormalizeSQLDouble(dati.C_AirmassMax))
@@ -1124,6 +1128,7 @@ Public Class RoboTargetEngine
 
 
       command = New SQLite.SQLiteCommand(sb.ToString, conn)
+      command.Parameters.AddWithValue("@C_HFDMeanLimit", dati.C_HFDMeanLimit)
       command.ExecuteNonQuery()
       command.Dispose()
 

@@ -1,0 +1,33 @@
+-- Schema of VoyRT.db, the RoboTarget database of RoboTargetEngine: sqlite3 VoyRT.db < VoyRT.sql
+CREATE TABLE Version (vers INTEGER NOT NULL);
+INSERT INTO Version (vers) VALUES (1);
+
+CREATE TABLE DBSet (
+  RefGuid TEXT PRIMARY KEY, Name TEXT NOT NULL, ProfileName TEXT, IsDefault BOOLEAN NOT NULL,
+  Status INTEGER NOT NULL, Note TEXT);
+
+CREATE TABLE DBBaseSequence (
+  RefGuid TEXT PRIMARY KEY, Name TEXT NOT NULL, FileName TEXT NOT NULL, ProfileName TEXT,
+  IsDefault BOOLEAN NOT NULL, Status INTEGER NOT NULL, Note TEXT);
+
+CREATE TABLE DBTarget (
+  RefGuid TEXT PRIMARY KEY, RefGuidSet TEXT NOT NULL, RefGuidBaseSequence TEXT NOT NULL, TargetName TEXT NOT NULL,
+  RAJ2000 REAL NOT NULL, DECJ2000 REAL NOT NULL, PA REAL NOT NULL,
+  Status INTEGER NOT NULL, StatusOp INTEGER NOT NULL, Priority INTEGER NOT NULL, Note TEXT, DateCreation DATETIME,
+  C_Mask TEXT, C_AltMin REAL, C_SqmMin REAL, C_HAStart REAL, C_HAEnd REAL,
+  C_DateStart DATETIME, C_DateEnd DATETIME, C_TimeStart DATETIME, C_TimeEnd DATETIME,
+  C_MoonDown BOOLEAN, C_MoonPhaseMin INTEGER, C_MoonPhaseMax INTEGER, C_MoonDistanceDegree REAL,
+  C_HFDMeanLimit REAL, C_MaxTimeForDay INTEGER, C_AirmassMin REAL, C_AirmassMax REAL);
+
+CREATE TABLE DBShot (
+  RefGuid TEXT PRIMARY KEY, RefGuidTarget TEXT NOT NULL, Label TEXT NOT NULL, FilterIndex INTEGER NOT NULL,
+  Num INTEGER NOT NULL, Bin INTEGER NOT NULL, ReadoutMode INTEGER NOT NULL, Type INTEGER NOT NULL,
+  Speed INTEGER NOT NULL, Gain INTEGER NOT NULL, Offset INTEGER NOT NULL, Exposure REAL NOT NULL,
+  the_order INTEGER NOT NULL, Done BOOLEAN NOT NULL, Enabled BOOLEAN NOT NULL);
+
+-- Emptied by RoboTargetEngine.ClearData; the engine reads no column of them.
+CREATE TABLE Logger (Id INTEGER PRIMARY KEY);
+CREATE TABLE DBTempCSV (Id INTEGER PRIMARY KEY);
+CREATE TABLE Note (Id INTEGER PRIMARY KEY);
+CREATE TABLE DBArgosArt (Id INTEGER PRIMARY KEY);
+CREATE TABLE DBArgosVelocityArt (Id INTEGER PRIMARY KEY);
