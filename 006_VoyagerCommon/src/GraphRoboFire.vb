@@ -37,7 +37,7 @@ Public Class GraphRoboFire
         Me.Refresh()
     End Sub
 
-    Public Sub PlotChart(ByRef img As StarManager.RawImage, ByRef stella As StarEngine.StelleCandidateObject, ByRef mImgCopy() As Single, ByRef maxADU As Integer)
+    Public Sub PlotChart(ByRef img As StarManager.RawImage, ByRef stella As StarEngineSTF.StelleCandidateObject, ByRef mImgCopy() As Single, ByRef maxADU As Integer)
         Chart1.Series.Clear()
         ' With no star the chart stays empty while the labels and thumbnail keep their previous
         ' contents.

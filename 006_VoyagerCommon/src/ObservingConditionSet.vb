@@ -138,7 +138,7 @@ Public Class ObservingConditionSet
     Public Sub Reframe(numsec As Integer, angleEqual As Double)
         SyncLock lockObj
             RedefinedPeriod = New TimeSpan(0, 0, numsec)
-            RedefinedEqualAngle = angleEqual
+            RedefinedEqualAngle = Math.Abs(angleEqual)
         End SyncLock
         ' Series already built keep their old period, so everything is cleared to rebuild them
         ' with the new one.

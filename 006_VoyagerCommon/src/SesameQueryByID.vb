@@ -20,9 +20,14 @@ Public Class SesameQueryByID
 
     '4.3.4.2. Resolve an object름 coordinates
     '4.3.4.2.1. http://cdsws.u-strasbg.fr/axis/services/Sesame?method=js_sesame_resolver&amp;object=Virgo+A
+    ''' <summary>
+    ''' The resolver's address, from the setting SesameUrl (appSettings) when the program gives one.
+    ''' </summary>
+    Public Shared UrlSesame As String = If(System.Configuration.ConfigurationManager.AppSettings("SesameUrl"), "http://cdsws.u-strasbg.fr/axis/services/Sesame?method=js_sesame_resolver&object=ObjID")
+
     Public Shared Function Search(ByVal objID As String) As Result
         ' The placeholder ObjID is replaced with the object name exactly as passed in.
-        Dim sesurl As String = "ttp://cdsws.u-strasbg.fr/axis/services/Sesame?method=js_sesame_resolver%26object=ObjID"
+        Dim sesurl As String = UrlSesame
         Dim wbc As New WebClient
         Dim ret As New Result
         Dim sb As New Text.StringBuilder

@@ -67,10 +67,7 @@ Public Class TargetImportClass
             ' The caller's list is replaced before anything can fail, so on ERRORE it receives an
             ' empty list, never its old contents.
             listaDati = New List(Of ResearchTargetInfo)
-            ' With a plain String argument, String.Split uses only the first character of vbCrLf
-            ' (the carriage return). Every line after the first keeps its leading line feed, and a
-            ' line holding only that line feed is treated as blank by the Trim check below.
-            Dim righe() As String = ReadAllText(filename).Split(vbCrLf)
+            Dim righe() As String = ReadAllText(filename).Split({vbCrLf}, StringSplitOptions.None)
             Dim righeErrate As Int32 = 0
             Dim osservazioniOK As Int32 = 0
             Dim currentLine As String
@@ -80,7 +77,7 @@ Public Class TargetImportClass
             For Each currentLine In righe
                 Try
 
-                    If currentLine.ToUpper = "ID;RA;Dec;PA;ORDER" Then ' Note:don t import header
+                    If currentLine.ToUpper = "ID;RA;Dec;PA;ORDER".ToUpper Then ' Note:don t import header
                         totaleRighe -= 1
                         Continue For
                     End If
@@ -140,7 +137,7 @@ Public Class TargetImportClass
         Try
             lastError = ""
             listaDati = New List(Of ResearchTargetInfo)
-            Dim righe() As String = ReadAllText(filename).Split(vbCrLf)
+            Dim righe() As String = ReadAllText(filename).Split({vbCrLf}, StringSplitOptions.None)
             Dim righeErrate As Int32 = 0
             Dim osservazioniOK As Int32 = 0
             Dim currentLine As String
@@ -149,7 +146,7 @@ Public Class TargetImportClass
             For Each currentLine In righe
                 Try
 
-                    If currentLine.ToUpper = "ID;RA;Dec;ORDER" Then ' Note:don t import header
+                    If currentLine.ToUpper = "ID;RA;Dec;ORDER".ToUpper Then ' Note:don t import header
                         totaleRighe -= 1
                         Continue For
                     End If
@@ -444,7 +441,7 @@ Public Class TargetImportClass
         Try
             lastError = ""
             listaDati = New List(Of ResearchTargetInfoEX)
-            Dim righe() As String = ReadAllText(filename).Split(vbCrLf)
+            Dim righe() As String = ReadAllText(filename).Split({vbCrLf}, StringSplitOptions.None)
             Dim righeErrate As Int32 = 0
             Dim osservazioniOK As Int32 = 0
             Dim currentLine As String
@@ -533,8 +530,7 @@ Public Class TargetImportClass
                     righeErrate += 1
                 End Try
             Next
-            ' Despite its name, this comparer sorts by Order descending. Orders are assigned 1..n
-            ' in paste order, so the first pasted row ends up last in the list.
+            ' Orders are assigned 1..n in paste order, so the ascending sort keeps the pasted order.
             listaDati.Sort(New ResearchTargetInfoDoubleComparer)
             If righe.Length = 0 Then Return RESULT_IMPORT.EMPTY
             If osservazioniOK = 0 Then Throw New Exception("EMPTY LIST")
@@ -635,7 +631,7 @@ Public Class TargetImportClass
     End Class
 
     ''' <summary>
-    ''' Sorts descending by Order. Nothing still sorts first.
+    ''' Sorts ascending by Order. Nothing sorts first.
     ''' </summary>
     Private Class ResearchTargetInfoDoubleComparer
         Implements IComparer(Of ResearchTargetInfoDouble)
@@ -653,9 +649,9 @@ Public Class TargetImportClass
             ElseIf IsNothing(b) Then
                 Return 1
 
-            ElseIf a.Order < b.Order Then
-                Return 1
             ElseIf a.Order > b.Order Then
+                Return 1
+            ElseIf a.Order < b.Order Then
                 Return -1
 
             Else
