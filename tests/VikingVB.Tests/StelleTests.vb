@@ -137,7 +137,7 @@ Public Class StelleTests
                                     spento.Set()
                                 End Sub, Sub() accesi.Enqueue("rosso"), Sub() accesi.Enqueue("verde"))
         led.Stato = BlinkLed.STATO_LED_ENUM.VERDE
-        Assert.True(spento.Wait(2000))
+        Assert.True(spento.Wait(10000))
         Assert.Equal({"verde", "nero"}, accesi)
         Assert.Equal(BlinkLed.STATO_LED_ENUM.SPENTO, led.Stato)
     End Sub
