@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Namespace Viking.Locale
+Namespace Viking.Remoto
     
     ''' <summary>
     ''' Body of the EliminaLicense request. Field names, order and the tempuri.org namespace must
@@ -62,13 +62,13 @@ Namespace Viking.Locale
         ''' being matched to this field.
         ''' </summary>
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="EliminaLicenseResponse", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.EliminaLicenseResponseBody
+        Public Body As Viking.Remoto.EliminaLicenseResponseBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.EliminaLicenseResponseBody)
+        Public Sub New(ByVal Body As Viking.Remoto.EliminaLicenseResponseBody)
             MyBase.New
             Me.Body = Body
         End Sub
@@ -85,13 +85,13 @@ Namespace Viking.Locale
         ''' reading the result.
         ''' </summary>
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
-        Public EliminaLicenseResult As Viking.Locale.ResultGeneric
+        Public EliminaLicenseResult As Viking.Remoto.ResultGeneric
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal EliminaLicenseResult As Viking.Locale.ResultGeneric)
+        Public Sub New(ByVal EliminaLicenseResult As Viking.Remoto.ResultGeneric)
             MyBase.New
             Me.EliminaLicenseResult = EliminaLicenseResult
         End Sub
@@ -108,13 +108,13 @@ Namespace Viking.Locale
         ''' equal the operation's request element name.
         ''' </summary>
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetDatiQuery", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetDatiQueryRequestBody
+        Public Body As Viking.Remoto.GetDatiQueryRequestBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.GetDatiQueryRequestBody)
+        Public Sub New(ByVal Body As Viking.Remoto.GetDatiQueryRequestBody)
             MyBase.New
             Me.Body = Body
         End Sub
@@ -134,13 +134,13 @@ Namespace Viking.Locale
         ''' is not filled.
         ''' </summary>
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetDatiQueryResponse", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetDatiQueryResponseBody
+        Public Body As Viking.Remoto.GetDatiQueryResponseBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.GetDatiQueryResponseBody)
+        Public Sub New(ByVal Body As Viking.Remoto.GetDatiQueryResponseBody)
             MyBase.New
             Me.Body = Body
         End Sub
@@ -157,13 +157,13 @@ Namespace Viking.Locale
         ''' request.
         ''' </summary>
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetDatiSeriale", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetDatiSerialeRequestBody
+        Public Body As Viking.Remoto.GetDatiSerialeRequestBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.GetDatiSerialeRequestBody)
+        Public Sub New(ByVal Body As Viking.Remoto.GetDatiSerialeRequestBody)
             MyBase.New
             Me.Body = Body
         End Sub
@@ -179,13 +179,13 @@ Namespace Viking.Locale
     Public Class GetDatiSerialeResponse
         
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetDatiSerialeResponse", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetDatiSerialeResponseBody
+        Public Body As Viking.Remoto.GetDatiSerialeResponseBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.GetDatiSerialeResponseBody)
+        Public Sub New(ByVal Body As Viking.Remoto.GetDatiSerialeResponseBody)
             MyBase.New
             Me.Body = Body
         End Sub
@@ -201,41 +201,15 @@ Namespace Viking.Locale
         ''' As with the other results, a missing element leaves this field Nothing.
         ''' </summary>
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
-        Public GetDatiSerialeResult As Viking.Locale.ResultGeneric
+        Public GetDatiSerialeResult As Viking.Remoto.ResultGeneric
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal GetDatiSerialeResult As Viking.Locale.ResultGeneric)
+        Public Sub New(ByVal GetDatiSerialeResult As Viking.Remoto.ResultGeneric)
             MyBase.New
             Me.GetDatiSerialeResult = GetDatiSerialeResult
-        End Sub
-    End Class
-    
-    '''<summary>
-    '''Messaggio restituito da: GetTrialLicenseEx.
-    '''</summary>
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Public Class GetTrialLicenseExResponse
-        
-        ''' <summary>
-        ''' The trial licence reply follows the same rule. Its body element must be named
-        ''' GetTrialLicenseExResponse.
-        ''' </summary>
-        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetTrialLicenseExResponse", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetTrialLicenseExResponseBody
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal Body As Viking.Locale.GetTrialLicenseExResponseBody)
-            MyBase.New
-            Me.Body = Body
         End Sub
     End Class
     
@@ -250,88 +224,13 @@ Namespace Viking.Locale
         ''' GetUpdateRequestBody.
         ''' </summary>
         <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetUpdate", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetUpdateRequestBody
+        Public Body As Viking.Remoto.GetUpdateRequestBody
         
         Public Sub New()
             MyBase.New
         End Sub
         
-        Public Sub New(ByVal Body As Viking.Locale.GetUpdateRequestBody)
-            MyBase.New
-            Me.Body = Body
-        End Sub
-    End Class
-    
-    '''<summary>
-    '''Una classe Wrapper di corpo utilizzata per contenere i parametri di:
-    '''GetUpdate
-    '''</summary>
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.Runtime.Serialization.DataContractAttribute(Namespace:="http://tempuri.org/"),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Public Class GetUpdateRequestBody
-        
-        ''' <summary>
-        ''' The field name becomes the XML element name, and XML names are case-sensitive. It must
-        ''' stay lower case rather than become Seriale to match the other bodies.
-        ''' </summary>
-        <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
-        Public seriale As String
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal seriale As String)
-            MyBase.New
-            Me.seriale = seriale
-        End Sub
-    End Class
-    
-    '''<summary>
-    '''Messaggio restituito da: GetUpdate.
-    '''</summary>
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Public Class GetUpdateResponse
-        
-        <System.ServiceModel.MessageBodyMemberAttribute(Name:="GetUpdateResponse", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.GetUpdateResponseBody
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal Body As Viking.Locale.GetUpdateResponseBody)
-            MyBase.New
-            Me.Body = Body
-        End Sub
-    End Class
-    
-    ''' <summary>
-    ''' Request envelope for ModLicense. The body it carries must use the tempuri.org namespace like
-    ''' the other contracts.
-    ''' </summary>
-    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
-     System.ServiceModel.MessageContractAttribute(IsWrapped:=false),  _
-     System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Public Class ModLicenseRequest
-        
-        ''' <summary>
-        ''' Renaming this element away from ModLicense changes the operation the service sees.
-        ''' </summary>
-        <System.ServiceModel.MessageBodyMemberAttribute(Name:="ModLicense", [Namespace]:="http://tempuri.org/", Order:=0)>  _
-        Public Body As Viking.Locale.ModLicenseRequestBody
-        
-        Public Sub New()
-            MyBase.New
-        End Sub
-        
-        Public Sub New(ByVal Body As Viking.Locale.ModLicenseRequestBody)
+        Public Sub New(ByVal Body As Viking.Remoto.GetUpdateRequestBody)
             MyBase.New
             Me.Body = Body
         End Sub

@@ -192,7 +192,7 @@ Namespace Viking.Remoto
     
     ''' <summary>
     ''' ConfigurationName must match the contract named on the client endpoint in the application
-    ''' configuration. Locale uses Locale.Service1Soap for the same operations.
+    ''' configuration.
     ''' </summary>
     <System.ServiceModel.ServiceContractAttribute(ConfigurationName:="Remoto.Service1Soap"),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
@@ -202,126 +202,6 @@ Namespace Viking.Remoto
         ''' Each Action must equal the service's SOAPAction for that operation. ReplyAction "*"
         ''' accepts a reply whatever its action header.
         ''' </summary>
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/GetTrialLicenseEx", ReplyAction:="*")>  _
-        Function GetTrialLicenseEx(ByVal request As GetTrialLicenseExRequest) As GetTrialLicenseExResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/GetUpdate", ReplyAction:="*")>  _
-        Function GetUpdate(ByVal request As GetUpdateRequest) As GetUpdateResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/TestConnectionData", ReplyAction:="*")>  _
-        Function TestConnectionData(ByVal request As TestConnectionDataRequest) As TestConnectionDataResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/GetDatiSeriale", ReplyAction:="*")>  _
-        Function GetDatiSeriale(ByVal request As GetDatiSerialeRequest) As GetDatiSerialeResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/SaveLicense", ReplyAction:="*")>  _
-        Function SaveLicense(ByVal request As SaveLicenseRequest) As SaveLicenseResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/ModLicense", ReplyAction:="*")>  _
-        Function ModLicense(ByVal request As ModLicenseRequest) As ModLicenseResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/EliminaLicense", ReplyAction:="*")>  _
-        Function EliminaLicense(ByVal request As EliminaLicenseRequest) As EliminaLicenseResponse
-        
-        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/GetDatiQuery", ReplyAction:="*")>  _
-        Function GetDatiQuery(ByVal request As GetDatiQueryRequest) As GetDatiQueryResponse
-    End Interface
-    
-End Namespace
-
-Namespace Viking.Locale
-    
-    ''' <summary>
-    ''' Same contract names and namespace as the Remoto enums, so the XML is identical, but these
-    ''' are separate types. With Option Strict On, a Remoto value needs an explicit conversion
-    ''' before it can be assigned here.
-    ''' </summary>
-    <System.Runtime.Serialization.DataContractAttribute(Name:="RESULT_ENUM", [Namespace]:="http://tempuri.org/"),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")>  _
-    Public Enum RESULT_ENUM As Integer
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        UNDEFINED = 0
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK = 1
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK_EXISTS = 2
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK_EXPIRED = 3
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK_LICENSED = 4
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_DATA = 5
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_LICENSE = 6
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_MAGIC = 7
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_DB = 8
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_METHOD = 9
-    End Enum
-    
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="RESULT_GENERIC_ENUM", [Namespace]:="http://tempuri.org/")>  _
-    Public Enum RESULT_GENERIC_ENUM As Integer
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        UNDEFINED = 0
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK = 1
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_DB = 2
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_METHOD = 3
-    End Enum
-    
-    <System.Runtime.Serialization.DataContractAttribute(Name:="RESULT_UPDATE_ENUM", [Namespace]:="http://tempuri.org/"),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")>  _
-    Public Enum RESULT_UPDATE_ENUM As Integer
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        UNDEFINED = 0
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        OK = 1
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_DATA = 2
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_LICENSE = 3
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_MAGIC = 4
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_DB = 5
-        
-        <System.Runtime.Serialization.EnumMemberAttribute()>  _
-        ERROR_METHOD = 6
-    End Enum
-    
-    ''' <summary>
-    ''' Same actions and message shapes as Remoto.Service1Soap. Only the configuration name differs,
-    ''' which is what selects the endpoint.
-    ''' </summary>
-    <System.ServiceModel.ServiceContractAttribute(ConfigurationName:="Locale.Service1Soap"),  _
-     System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")>  _
-    Public Interface Service1Soap
-        
         <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/GetTrialLicenseEx", ReplyAction:="*")>  _
         Function GetTrialLicenseEx(ByVal request As GetTrialLicenseExRequest) As GetTrialLicenseExResponse
         
