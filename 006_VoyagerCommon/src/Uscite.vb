@@ -19,13 +19,8 @@ Public Class UscitaRele
         Valore = _valore
     End Sub
 
-    ''' <summary>
-    ''' A state name (any case) or number; anything else is UNDEF.
-    ''' </summary>
     Public Shared Function ParseStato(valore As Object) As STATO
-        Dim s As STATO
-        If Not IsNothing(valore) AndAlso [Enum].TryParse(valore.ToString, True, s) AndAlso [Enum].IsDefined(GetType(STATO), s) Then Return s
-        Return STATO.UNDEF
+        Return Uscite.ParseStato(Of STATO)(valore)
     End Function
 
     Public Shared Function ToStringHashTable(ByRef HT As Hashtable, num As Integer) As String
@@ -57,9 +52,7 @@ Public Class UscitaAutomazione
     End Sub
 
     Public Shared Function ParseStato(valore As Object) As STATO
-        Dim s As STATO
-        If Not IsNothing(valore) AndAlso [Enum].TryParse(valore.ToString, True, s) AndAlso [Enum].IsDefined(GetType(STATO), s) Then Return s
-        Return STATO.UNDEF
+        Return Uscite.ParseStato(Of STATO)(valore)
     End Function
 
     Public Shared Function ToStringHashTable(ByRef HT As Hashtable, num As Integer) As String
@@ -69,6 +62,15 @@ Public Class UscitaAutomazione
 End Class
 
 Friend Module Uscite
+
+    ''' <summary>
+    ''' The state named (any case) or numbered by valore; anything else is UNDEF, the first member.
+    ''' </summary>
+    Friend Function ParseStato(Of T As Structure)(valore As Object) As T
+        Dim s As T
+        If Not IsNothing(valore) AndAlso [Enum].TryParse(valore.ToString, True, s) AndAlso [Enum].IsDefined(GetType(T), s) Then Return s
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' "[1:ON,2:OFF]" for the items with Integer keys 1 to num, as IngressoDigitale.ToStringHashTable.
