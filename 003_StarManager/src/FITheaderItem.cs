@@ -98,12 +98,4 @@ namespace StarManager
             return Encoding.ASCII.GetBytes(card);
         }
     }
-
-    /// <summary>
-    /// The name written as the creating software of a FITS file.
-    /// </summary>
-    public static class Instance_Data
-    {
-        public static string MyName = "StarManager";
-    }
 }
