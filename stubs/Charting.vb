@@ -1,7 +1,9 @@
 ' Stand-in for the chart control of System.Windows.Forms.DataVisualization, whose Mono build is not
 ' implemented (BeginInit, ChartAreas.Add and Series.Add throw). It holds the members GraphRoboFire uses
 ' and draws each series as a polyline in the chart's client area, scaled to the Y axis limits when they
-' are set and to the data otherwise.
+' are set and to the data otherwise. A change to a series, its points or colour, or an axis limit
+' repaints the charts.
+Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports System.Drawing
 
@@ -26,6 +28,20 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property ChartAreas As New List(Of ChartArea)
         Public ReadOnly Property Legends As New List(Of Legend)
         Public ReadOnly Property Series As New SeriesCollection
+        Friend Shared Event Cambiato()
+
+        Public Sub New()
+            AddHandler Cambiato, AddressOf Invalidate
+        End Sub
+
+        Friend Shared Sub Ridisegna()
+            RaiseEvent Cambiato()
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            RemoveHandler Cambiato, AddressOf Invalidate
+            MyBase.Dispose(disposing)
+        End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
@@ -49,8 +65,25 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         End Sub
     End Class
 
+    ''' <summary>
+    ''' A list whose additions and clearing repaint the charts.
+    ''' </summary>
+    Public Class ListaGrafico(Of T)
+        Inherits Collection(Of T)
+
+        Protected Overrides Sub InsertItem(index As Integer, item As T)
+            MyBase.InsertItem(index, item)
+            Chart.Ridisegna()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            Chart.Ridisegna()
+        End Sub
+    End Class
+
     Public Class SeriesCollection
-        Inherits List(Of Series)
+        Inherits ListaGrafico(Of Series)
 
         Public Overloads Function Add(name As String) As Series
             Dim s As New Series With {.Name = name}
@@ -69,8 +102,27 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     Public Class Axis
         Public Property LineColor As Color
-        Public Property Minimum As Double = Double.NaN
-        Public Property Maximum As Double = Double.NaN
+        Private m_min As Double = Double.NaN, m_max As Double = Double.NaN
+
+        Public Property Minimum As Double
+            Get
+                Return m_min
+            End Get
+            Set(value As Double)
+                m_min = value
+                Chart.Ridisegna()
+            End Set
+        End Property
+
+        Public Property Maximum As Double
+            Get
+                Return m_max
+            End Get
+            Set(value As Double)
+                m_max = value
+                Chart.Ridisegna()
+            End Set
+        End Property
         Public ReadOnly Property LabelStyle As New LabelStyle
         Public ReadOnly Property MajorGrid As New Grid
         Public ReadOnly Property MinorGrid As New Grid
@@ -96,12 +148,22 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property Legend As String
         Public Property LegendText As String
         Public Property ChartType As SeriesChartType
-        Public Property Color As Color = Color.Black
+        Private m_colore As Color = Color.Black
+
+        Public Property Color As Color
+            Get
+                Return m_colore
+            End Get
+            Set(value As Color)
+                m_colore = value
+                Chart.Ridisegna()
+            End Set
+        End Property
         Public ReadOnly Property Points As New DataPointCollection
     End Class
 
     Public Class DataPointCollection
-        Inherits List(Of DataPoint)
+        Inherits ListaGrafico(Of DataPoint)
 
         Public Sub AddXY(x As Double, y As Double)
             Add(New DataPoint With {.XValue = x, .YValues = {y}})

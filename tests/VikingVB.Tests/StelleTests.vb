@@ -54,16 +54,37 @@ Public Class StelleTests
         Dim stella As New StarEngineSTF.StelleCandidateObject With {.confini = New Rectangle(55, 45, 11, 11), .centroide = New PointF(60, 50), .Background = 1000, .flux = 12345.4, .HFD = 4.567, .Peak = 21000}
         Using f As New GraphRoboFire
             f.Show()
-            f.PlotChart(New RawImage(img), stella, copia, 65535)
-            Application.DoEvents()
+            Attendi()
             Dim grafico As DataVisualization.Charting.Chart = CType(f.Controls.Find("Chart1", True)(0), DataVisualization.Charting.Chart)
+            Dim ridisegni As Integer = 0
+            AddHandler grafico.Paint, Sub() ridisegni += 1
+            f.PlotChart(New RawImage(img), stella, copia, 65535)
+            Attendi()
             Assert.Equal(5, grafico.Series.Count)
             Assert.Equal(28, grafico.Series(0).Points.Count)
             Assert.InRange(grafico.Series(0).Points.Max(Function(p) p.YValues(0)), 20500.0, 21500.0)
             Assert.Equal("12345", f.Controls.Find("LabelFWHMXLabel", True)(0).Text)
+            ' The form shows the plotted profile: the chart paints again, and its drawing holds the profile's colour.
+            Assert.True(ridisegni > 0)
+            Dim disegno As New Bitmap(grafico.Width, grafico.Height)
+            grafico.DrawToBitmap(disegno, New Rectangle(Point.Empty, grafico.Size))
+            Dim verdi As Integer = 0
+            For x As Integer = 0 To disegno.Width - 1
+                For y As Integer = 0 To disegno.Height - 1
+                    If disegno.GetPixel(x, y).ToArgb = Color.Green.ToArgb Then verdi += 1
+                Next
+            Next
+            Assert.True(verdi > 20, verdi.ToString)
             f.SetTime(1234)
             f.AutorizzaChiusura()
         End Using
+    End Sub
+
+    Private Shared Sub Attendi()
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(30)
+        Next
     End Sub
 
     <Fact>

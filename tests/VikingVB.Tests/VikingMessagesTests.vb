@@ -62,12 +62,14 @@ Public Class VikingMessagesTests
             e.Inst = 2
             Dim ht As Hashtable = Parsed(e.GetJSONEvent)
             Assert.IsType(Of String)(ht("Event"))
+            ' Every event, state events included, writes its own header and the time of writing.
+            Assert.Equal("viking", ht("Host"))
+            Assert.Equal(2.0, ht("Inst"))
+            Assert.InRange(CDbl(ht("TimeStamp")), (Date.UtcNow.AddMinutes(-1) - New Date(1970, 1, 1)).TotalMilliseconds, (Date.UtcNow - New Date(1970, 1, 1)).TotalMilliseconds)
             letti.Add(ht)
         Next
         Assert.Equal("Version", letti(0)("Event"))
         Assert.Equal("2", letti(0)("VIKVersion"))
-        Assert.Equal("viking", letti(2)("Host"))
-        Assert.Equal(2.0, letti(3)("Inst"))
         Assert.Equal(1.0, letti(4)("O3"))
         Assert.Equal(0.0, letti(4)("O2"))
         Assert.Equal(1.0, letti(5)("Data")("In2"))

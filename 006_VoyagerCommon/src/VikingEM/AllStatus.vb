@@ -24,7 +24,7 @@ Namespace VikingEM
         Public Sub New()
             ' Each count placeholder is followed by "},". Its replacement opens the data object,
             ' and the template closes it.
-            JSONString = "{""Event"": ""AllStatus"",""TimeStamp"": 1.493383822474951E+12,""Host"": ""localhost"", ""Inst"": 1, "
+            JSONString = "{""Event"": ""AllStatus"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>, "
             JSONString &= "<LINK>,"
             JSONString &= "<OUT_NUMBER>},"
             JSONString &= "<DIGIN_NUMBER>},"

@@ -14,7 +14,7 @@ Namespace VikingEM
         Public State As STATO_ENUM
 
         Public Sub New()
-            JSONString = "{""Event"": ""AppState"",""TimeStamp"": 1.493487909237051E+12,""Host"":""localhost"",""Inst"":1,""State"":""<STATE>""}"
+            JSONString = "{""Event"": ""AppState"",""TimeStamp"": <TIMESTAMP>,""Host"":""<HOST>"",""Inst"":<INST>,""State"":""<STATE>""}"
         End Sub
 
         ''' <summary>

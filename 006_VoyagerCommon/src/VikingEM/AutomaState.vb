@@ -11,7 +11,7 @@ Namespace VikingEM
         Public Automa As Hashtable
 
         Public Sub New()
-            JSONString = "{""Event"": ""AutomaState"",""TimeStamp"": 1.494419014886596E+12,""Host"": ""localhost"", ""Inst"": 1, ""AutomaNumber"": <AUTOMA_NUMBER>, ""Data"": {<DATA>}}"
+            JSONString = "{""Event"": ""AutomaState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>, ""AutomaNumber"": <AUTOMA_NUMBER>, ""Data"": {<DATA>}}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

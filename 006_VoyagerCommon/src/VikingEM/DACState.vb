@@ -11,7 +11,7 @@ Namespace VikingEM
         Public DAC() As Integer
 
         Public Sub New()
-            JSONString = "{""Event"": ""DACState"",""TimeStamp"": 1.497955838732558E+12,""Host"": ""localhost"", ""Inst"": 1,""DACNumber"": <DAC_NUMBER>, ""Data"": {<DATA>}}"
+            JSONString = "{""Event"": ""DACState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>,""DACNumber"": <DAC_NUMBER>, ""Data"": {<DATA>}}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

@@ -11,7 +11,7 @@ Namespace VikingEM
         Public InAna() As Integer
 
         Public Sub New()
-            JSONString = "{""Event"": ""InAnaState"",""TimeStamp"": 1.501243756485008E+12,""Host"": ""localhost"", ""Inst"": 1,""InAnaNumber"": <INANA_NUMBER>, ""Data"": {<DATA>}}"
+            JSONString = "{""Event"": ""InAnaState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>,""InAnaNumber"": <INANA_NUMBER>, ""Data"": {<DATA>}}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

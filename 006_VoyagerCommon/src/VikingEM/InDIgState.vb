@@ -11,7 +11,7 @@ Namespace VikingEM
         Public InDig() As Boolean
 
         Public Sub New()
-            JSONString = "{""Event"": ""InDigState"",""TimeStamp"": 1.494383147636345E+12,""Host"": ""localhost"", ""Inst"": 1, ""InDigNumber"": <INDIG_NUMBER>, ""Data"": {<DATA>}}"
+            JSONString = "{""Event"": ""InDigState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>, ""InDigNumber"": <INDIG_NUMBER>, ""Data"": {<DATA>}}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

@@ -11,7 +11,7 @@ Namespace VikingEM
         Public ObsCond As ObservingConditionSet
 
         Public Sub New()
-            JSONString = "{""Event"": ""ObservingConditionsChanged"",""TimeStamp"": 1.549917486633874E+12,""Host"": ""localhost"",""Inst"": 1,""Number"": <NUMBER>,""Data"": [<DATA>]}"
+            JSONString = "{""Event"": ""ObservingConditionsChanged"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"",""Inst"": <INST>,""Number"": <NUMBER>,""Data"": [<DATA>]}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

@@ -11,7 +11,7 @@ Namespace VikingEM
         Public Out() As Boolean
 
         Public Sub New()
-            JSONString = "{""Event"": ""OutState"",""TimeStamp"": 1.494761911412467E+12,""Host"": ""localhost"",""Inst"": 1, ""OutNumber"": <OUT_NUMBER>,<DATA>}"
+            JSONString = "{""Event"": ""OutState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"",""Inst"": <INST>, ""OutNumber"": <OUT_NUMBER>,<DATA>}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento

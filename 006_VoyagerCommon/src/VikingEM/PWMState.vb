@@ -11,7 +11,7 @@ Namespace VikingEM
         Public PWM() As Integer
 
         Public Sub New()
-            JSONString = "{""Event"": ""PWMState"",""TimeStamp"": 1.49772194503423E+12,""Host"": ""localhost"", ""Inst"": 1, ""PWMNumber"": <PWM_NUMBER>, ""Data"": {<DATA>}}"
+            JSONString = "{""Event"": ""PWMState"",""TimeStamp"": <TIMESTAMP>,""Host"": ""<HOST>"", ""Inst"": <INST>, ""PWMNumber"": <PWM_NUMBER>, ""Data"": {<DATA>}}"
         End Sub
 
         Public Overrides Function GetTipoEvento() As IEvento._TipoEvento
