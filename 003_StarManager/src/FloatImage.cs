@@ -224,7 +224,7 @@ namespace StarManager
 			}
 
 			int h2;
-			float sum2 = 0;
+			float[] sum2 = new float[colorPlanes];
 			int y = rect.Y+rect.Height;
 
 			for (h2 = rect.Y, k = 0; h2 < y; h2++)
@@ -235,7 +235,7 @@ namespace StarManager
 					{
 						t = data[h];
 						ret.data[k] = t;
-						sum2 += t * t;
+						sum2[j] += t * t;
 						if (t > ret.max[j])
 							ret.max[j] = t;
 						if (t < ret.min[j])
@@ -249,8 +249,8 @@ namespace StarManager
 			}
 			for (k = 0; k < colorPlanes; k++)
 			{
-				ret.mean[k] = ret.sum[k] / ret.count;
-				ret.stddev[k] = (float)Math.Sqrt(ret.count * sum2 - ret.sum[k] * ret.sum[k]) / ret.count;
+				ret.mean[k] = ret.sum[k] / (rect.Width * rect.Height);
+				ret.stddev[k] = (float)Math.Sqrt((rect.Width * rect.Height) * sum2[k] - ret.sum[k] * ret.sum[k]) / (rect.Width * rect.Height);
 			}
 			return ret;
 		}
@@ -399,7 +399,7 @@ namespace StarManager
 			float unit=1f/255;
 			int d1 = bmp_data.Stride-width*3;
 			t=0;
-			float sum2=0f;
+			float[] sum2 = new float[colorPlanes];
 			unsafe 
 			{
 				byte *src = (byte*)bmp_data.Scan0.ToPointer();
@@ -411,7 +411,7 @@ namespace StarManager
 						{
 							t=(float)src[j]*unit;
 							data[i]=t;
-							sum2+=t*t;
+							sum2[j]+=t*t;
 							if (t>max[j])
 								max[j]=t;
 							if (t<min[j])
@@ -428,8 +428,8 @@ namespace StarManager
 			srcImg.UnlockBits(bmp_data);
 			for (k=0;k<colorPlanes;k++)
 			{
-				mean[k]=sum[k]/count;
-				stddev[k] = (float) Math.Sqrt(count*sum2-sum[k]*sum[k])/count;
+				mean[k]=sum[k]/(width*height);
+				stddev[k] = (float) Math.Sqrt((width*height)*sum2[k]-sum[k]*sum[k])/(width*height);
 			}
 		}
 
@@ -468,14 +468,14 @@ namespace StarManager
 
 			float t;
 			int i,p;
-			float sum2=0;
+			float[] sum2 = new float[colorPlanes];
 			for (p=0,i=0;p<width*height;p++)
 			{
 				for (j=0;j<colorPlanes;j++)
 				{
 					t=srcImg.data[i];
 					data[i]=t;
-					sum2+=t*t;
+					sum2[j]+=t*t;
 					if (t>max[j])
 						max[j]=t;
 					if (t<min[j])
@@ -486,8 +486,8 @@ namespace StarManager
 			}
 			for (k=0;k<srcImg.colorPlanes;k++)
 			{
-				mean[k]=sum[k]/count;
-				stddev[k] = (float) Math.Sqrt(count*sum2-sum[k]*sum[k])/count;
+				mean[k]=sum[k]/(width*height);
+				stddev[k] = (float) Math.Sqrt((width*height)*sum2[k]-sum[k]*sum[k])/(width*height);
 			}
 		}
 
@@ -565,7 +565,7 @@ namespace StarManager
 
 			float t;
 			int i,p;
-			float sum2=0f;
+			float[] sum2 = new float[colorPlanes];
 			float unit=1f/(float)aduMax;
 			for (p=0,i=0;p<width*height;p++)
 			{
@@ -573,7 +573,7 @@ namespace StarManager
 				{
 					t=(float)srcImg.Data[i]*unit;
 					data[i]=t;
-					sum2+=t*t;
+					sum2[j]+=t*t;
 					if (t>max[j])
 						max[j]=t;
 					if (t<min[j])
@@ -584,8 +584,8 @@ namespace StarManager
 			}
 			for (k=0;k<colorPlanes;k++)
 			{
-				mean[k]=sum[k]/count;
-				stddev[k] = (float) Math.Sqrt(count*sum2-sum[k]*sum[k])/count;
+				mean[k]=sum[k]/(width*height);
+				stddev[k] = (float) Math.Sqrt((width*height)*sum2[k]-sum[k]*sum[k])/(width*height);
 			}
 		}
 

@@ -149,7 +149,7 @@ namespace StarManager
             // create new image object
             FloatImageRaw newImage = new FloatImageRaw(rect.Width, rect.Height, colorPlanes);
 
-            float val, sqr = 0;
+            float val; float[] sqr = new float[colorPlanes];
             int pos, row, col;
             int i;
             for (i = 0; i < colorPlanes; i++)
@@ -175,7 +175,7 @@ namespace StarManager
 
                         newImage.imageData[pos] = val;
 
-                        sqr += val * val;
+                        sqr[j] += val * val;
                         // calculate maximum value for channel
                         if (val > newImage.maxVal[j])
                         {
@@ -196,8 +196,8 @@ namespace StarManager
 
             for (i = 0; i < newImage.colorPlanes; i++)
             {
-                newImage.aveVal[i] = newImage.sumVal[i] / newImage.count;
-                newImage.stdVal[i] = (float)Math.Sqrt(newImage.count * sqr - newImage.sumVal[i] * newImage.sumVal[i]) / newImage.count;
+                newImage.aveVal[i] = newImage.sumVal[i] / (rect.Width * rect.Height);
+                newImage.stdVal[i] = (float)Math.Sqrt((rect.Width * rect.Height) * sqr[i] - newImage.sumVal[i] * newImage.sumVal[i]) / (rect.Width * rect.Height);
             }
 
             // return new image object
@@ -357,13 +357,12 @@ namespace StarManager
 
             byte* ptr;
             BitmapData iData = srcImg.LockBits(new Rectangle(0, 0, width, height), ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb);
-            float sqr = 0;
+            float[] sqr = new float[colorPlanes];
             int row, col;
             float val;
 
             int dstOffset = iData.Stride - width * 3;
 
-            sqr = 0;
             ptr = (byte*)iData.Scan0.ToPointer();
             float deComp = 1f / 65535f;
             for (row = 0, k = 0; row < height; row++)
@@ -376,7 +375,7 @@ namespace StarManager
 
                         imageData[k] = val;
 
-                        sqr += val * val;
+                        sqr[i] += val * val;
                         // calculate maximum value for channel
                         if (val > maxVal[i])
                         {
@@ -399,8 +398,8 @@ namespace StarManager
             srcImg.UnlockBits(iData);
             for (j = 0; j < 3; j++)
             {
-                aveVal[j] = sumVal[j] / count;
-                stdVal[j] = (float)Math.Sqrt(count * sqr - sumVal[j] * sumVal[j]) / count;
+                aveVal[j] = sumVal[j] / (width * height);
+                stdVal[j] = (float)Math.Sqrt((width * height) * sqr[j] - sumVal[j] * sumVal[j]) / (width * height);
             }
         }
 
@@ -429,7 +428,7 @@ namespace StarManager
                 minVal[j] = 65535;
             }
 
-            float sqr = 0;
+            float[] sqr = new float[colorPlanes];
             int row;
             float val;
             i = 0;
@@ -441,7 +440,7 @@ namespace StarManager
 
                     imageData[i] = val;
 
-                    sqr += val * val;
+                    sqr[j] += val * val;
                     // calculate maximum value for channel
                     if (val > maxVal[j])
                     {
@@ -459,8 +458,8 @@ namespace StarManager
             }
             for (i = 0; i < srcImg.colorPlanes; i++)
             {
-                aveVal[i] = sumVal[i] / count;
-                stdVal[i] = (float)Math.Sqrt(count * sqr - sumVal[i] * sumVal[i]) / count;
+                aveVal[i] = sumVal[i] / (width * height);
+                stdVal[i] = (float)Math.Sqrt((width * height) * sqr[i] - sumVal[i] * sumVal[i]) / (width * height);
             }
         }
 

@@ -112,12 +112,12 @@ namespace StarManager
                             
                         }
                         else
-                            pixelSizeX = (double)header[i].value;
+                            pixelSizeX = Convert.ToDouble(header[i].value);
                     else
                     {
                         i = IndexOfHeader("PIXSIZE1");
                         if (i >= 0)
-                            pixelSizeX = (double)header[i].value * 1000.0d;
+                            pixelSizeX = Convert.ToDouble(header[i].value) * 1000.0d;
                     }
                 }
                 catch
@@ -146,12 +146,12 @@ namespace StarManager
                             pixelSizeY = Convert.ToDouble(header[i].value);
                         }
                         else
-                            pixelSizeY = (double)header[i].value;
+                            pixelSizeY = Convert.ToDouble(header[i].value);
                     else
                     {
                         i = IndexOfHeader("PIXSIZE2");
                         if (i >= 0)
-                            pixelSizeY = (double)header[i].value * 1000.0d;
+                            pixelSizeY = Convert.ToDouble(header[i].value) * 1000.0d;
                     }
                 }
                 catch
@@ -222,7 +222,7 @@ namespace StarManager
                     int i = IndexOfHeader("EXPTIME");
 
                     if (i >= 0)
-                        exposure = (double)header[i].value;
+                        exposure = Convert.ToDouble(header[i].value);
                 }
                 catch
                 {
@@ -533,13 +533,13 @@ namespace StarManager
                             float matOffset;
                             try
                             {
-                                matOffset = (float)(double)header[IndexOfHeader("BSCALE")].value;
+                                matOffset = (float)Convert.ToDouble(header[IndexOfHeader("BSCALE")].value);
                             }
                             catch { matOffset = 1; }
                             matMin = 0;
                             try
                             {
-                                matMin = (float)(double)header[IndexOfHeader("BZERO")].value;
+                                matMin = (float)Convert.ToDouble(header[IndexOfHeader("BZERO")].value);
                             }
                             catch
                             {

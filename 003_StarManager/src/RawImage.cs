@@ -143,7 +143,7 @@ namespace StarManager
                 img.m_Min[i] = float.MaxValue;
                 img.m_Max[i] = 0;
             }
-            float imgsum2 = 0f;
+            float[] imgsum2 = new float[m_ColorPlanes];
             int j=0, idx, posinicio;
             for (y=rect.Y; y<rect.Y + rect.Height; ++y )
             {
@@ -156,7 +156,7 @@ namespace StarManager
                     {
                         val = m_Data[idx];
                         img.m_Data[j] = val;
-                        imgsum2 += val * val;
+                        imgsum2[plano] += val * val;
                         if(val > img.m_Max[plano])
                             img.m_Max[plano] = val;
                         if(val < img.m_Min[plano])
@@ -170,8 +170,8 @@ namespace StarManager
             }
             for(n=0; n< img.m_ColorPlanes; ++n)
             {
-                img.Mean[n] = img.Sum[n] / img.m_Length;
-                img.StdDev[n] = (float)(Math.Sqrt(img.m_Length * imgsum2 - img.Sum[n] * img.Sum[n]) / img.m_Length);
+                img.Mean[n] = img.Sum[n] / (rect.Width * rect.Height);
+                img.StdDev[n] = (float)(Math.Sqrt((rect.Width * rect.Height) * imgsum2[n] - img.Sum[n] * img.Sum[n]) / (rect.Width * rect.Height));
             }
             return img;
         }
@@ -244,7 +244,7 @@ namespace StarManager
 
             m_Sum[0] =0;
             m_Mean[0] = 0;
-            m_Min[0] = 255;
+            m_Min[0] = float.MaxValue;
             m_Max[0] = 0;
             tot = (float)0;
             i = 0; j = 0; k=0;
@@ -302,7 +302,7 @@ namespace StarManager
             }
             BitmapData data = srcImg.LockBits(new Rectangle(0, 0, m_Width, m_Height), 
                 ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb);
-            float imgsum2 = 0f;
+            float[] imgsum2 = new float[m_ColorPlanes];
             int stride = data.Stride - m_Width * 3;
             byte* ptr = (byte*)data.Scan0.ToPointer();
             float f = 1.0f / 255.0f;
@@ -315,7 +315,7 @@ namespace StarManager
                     {
                         float val = ptr[n] * f;
                         m_Data[j] = val;
-                        imgsum2 += val * val;
+                        imgsum2[n] += val * val;
                         if(val > m_Max[n])
                             m_Max[n] = val;
                         if(val < m_Min[n])
@@ -333,8 +333,8 @@ namespace StarManager
             int plano;
             for(plano=0; plano< 3; ++plano)
             {
-                m_Mean[plano] = m_Sum[plano] / m_Length;
-                m_StdDev[plano] =(float)(Math.Sqrt(m_Length * imgsum2 - m_Sum[plano] * m_Sum[plano]) / m_Length);
+                m_Mean[plano] = m_Sum[plano] / (m_Width * m_Height);
+                m_StdDev[plano] =(float)(Math.Sqrt((m_Width * m_Height) * imgsum2[plano] - m_Sum[plano] * m_Sum[plano]) / (m_Width * m_Height));
             }
         }
         public  void FromRawImage(RawImage srcImg)
@@ -361,7 +361,7 @@ namespace StarManager
                 m_Min[i] = float.MaxValue;
                 m_Max[i] = 0;
             }
-            float imgsum2 = 0f;
+            float[] imgsum2 = new float[m_ColorPlanes];
             for (int i = 0, j = 0; i < m_Width * m_Height; ++i)
             {
                 int n = 0;
@@ -369,7 +369,7 @@ namespace StarManager
                 {
                     float val = srcImg.m_Data[j];
                     m_Data[j]= val;
-                    imgsum2 += val * val;
+                    imgsum2[n] += val * val;
                     if (val > m_Max[n])
                         m_Max[n] = val;
                     if (val < m_Min[n])
@@ -381,8 +381,8 @@ namespace StarManager
             }
                 for (int plano = 0; plano < srcImg.m_ColorPlanes; plano++)
                 {
-                    m_Mean[plano] = m_Sum[plano] / m_Length;
-                    m_StdDev[plano] = (float)(Math.Sqrt(m_Length * imgsum2 - m_Sum[plano] * m_Sum[plano]) / m_Length);
+                    m_Mean[plano] = m_Sum[plano] / (m_Width * m_Height);
+                    m_StdDev[plano] = (float)(Math.Sqrt((m_Width * m_Height) * imgsum2[plano] - m_Sum[plano] * m_Sum[plano]) / (m_Width * m_Height));
                 }
             }
 
@@ -779,7 +779,7 @@ namespace StarManager
                 m_Min[i] = float.MaxValue;
                 m_Max[i] = 0;
             }
-            float imgsum2 = 0f;
+            float[] imgsum2 = new float[m_ColorPlanes];
             for (int i = 0, j =0; i < m_Width * m_Height; ++i)
             {
                 int n = 0; 
@@ -787,7 +787,7 @@ namespace StarManager
                 {
                     float val = srcImg.Data[j];
                     m_Data[j]= val;
-                    imgsum2 += val * val;
+                    imgsum2[n] += val * val;
                     if(val > m_Max[n])
                         m_Max[n] = val;
                     if(val < m_Min[n])
@@ -799,8 +799,8 @@ namespace StarManager
             }
             for(int plano = 0; plano < srcImg.ColorPlanes; plano++)
             {
-                m_Mean[plano] = m_Sum[plano] / m_Length;
-                m_StdDev[plano] = (float)(Math.Sqrt(m_Length * imgsum2 - m_Sum[plano] * m_Sum[plano]) / m_Length);
+                m_Mean[plano] = m_Sum[plano] / (m_Width * m_Height);
+                m_StdDev[plano] = (float)(Math.Sqrt((m_Width * m_Height) * imgsum2[plano] - m_Sum[plano] * m_Sum[plano]) / (m_Width * m_Height));
             }
         }
 
@@ -1290,8 +1290,8 @@ namespace StarManager
             }
             for(i = 0; i < m_ColorPlanes; ++i)
             {
-                m_Mean[i] = m_Sum[i] / m_Length;
-                imgsum2[i] =  imgsum2[i] / m_Length - m_Mean[i] * m_Mean[i];
+                m_Mean[i] = m_Sum[i] / (m_Width * m_Height);
+                imgsum2[i] =  imgsum2[i] / (m_Width * m_Height) - m_Mean[i] * m_Mean[i];
                 m_StdDev[i] = (float)Math.Sqrt(imgsum2[i]);
             }
         }

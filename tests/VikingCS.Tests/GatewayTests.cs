@@ -10,14 +10,19 @@ using Xunit;
 // Runs the library against the gateway stand-in (stubs/openwebnet_gateway.py) on loopback.
 public class GatewayTests : IDisposable
 {
-    readonly Process gateway;
-    readonly int port;
+    Process gateway;
+    int port;
     readonly IBTCommChan chan = BTCommMgr.Instance.getCommChan(BTChanTypes.Open);
 
     public GatewayTests()
     {
+        StartGateway(0);
+    }
+
+    void StartGateway(int onPort)
+    {
         string script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/openwebnet_gateway.py"));
-        gateway = Process.Start(new ProcessStartInfo("python3", "\"" + script + "\" 0") { UseShellExecute = false, RedirectStandardOutput = true });
+        gateway = Process.Start(new ProcessStartInfo("python3", "\"" + script + "\" " + onPort) { UseShellExecute = false, RedirectStandardOutput = true });
         port = int.Parse(gateway.StandardOutput.ReadLine());
     }
 
@@ -126,5 +131,24 @@ public class GatewayTests : IDisposable
         var waited = Stopwatch.StartNew();
         while (chan.isConnected() && waited.ElapsedMilliseconds < 5000) Thread.Sleep(50);
         Assert.False(chan.isConnected());
+    }
+
+    [Fact]
+    public void AGatewayThatComesBackDeliversMonitorEventsAgain()
+    {
+        var got = new AutoResetEvent(false);
+        chan.HandleEvent("EventStatus", typeof(DefaultMsgEventStatus));
+        chan.notifyEventPippo += e => got.Set();
+        Connect("RW", port);
+        gateway.Kill();
+        gateway.WaitForExit();
+        var waited = Stopwatch.StartNew();
+        while (chan.isConnected() && waited.ElapsedMilliseconds < 5000) Thread.Sleep(50);
+        StartGateway(port);
+
+        ((BTOpenCommChan)chan).KeepAlive(null, null);
+        Assert.True(chan.isConnected());
+        chan.Send(new DefaultMsgRequest { Who = "1", What = "1", Where = "23" });
+        Assert.True(got.WaitOne(5000));
     }
 }

@@ -115,17 +115,24 @@ public class StarManagerTests : IDisposable
         string i32 = WriteFits("i32.fit", 32, new string[0], (x, y) => BigEndian(BitConverter.GetBytes(Pixel(x, y) * 1000)));
         string f32 = WriteFits("f32.fit", -32, new string[0], (x, y) => BigEndian(BitConverter.GetBytes(Pixel(x, y) + 0.25f)));
         string u8 = WriteFits("u8.fit", 8, new string[0], (x, y) => new[] { (byte)(x + 10 * y) });
+        string scaled = WriteFits("scaled.fit", 16, new[] { "BZERO   =                 1000", "BSCALE  =                    2", "XPIXSZ  =                    5" },
+            (x, y) => BigEndian(BitConverter.GetBytes((short)(Pixel(x, y) - 1000))));
 
         Assert.Equal(Expected(), Opened(u16));
         var fit = new ImageFITFast();
         fit.Open(u16);
         Assert.Equal("NGC 7000", fit.Object);
+        Assert.Equal(120.0, fit.Exposure);
         Assert.Equal(1000f, fit.image.Min[0]);
         Assert.Equal(3028f, fit.image.Max[0]);
 
         Assert.Equal(Expected().Select(v => v * 1000), Opened(i32));
         Assert.Equal(Expected().Select(v => v + 0.25f), Opened(f32));
         Assert.Equal(Enumerable.Range(0, W * H).Select(i => (float)(i % W + 10 * (i / W))), Opened(u8));
+        // Integer-form BZERO, BSCALE and pixel size are read as numbers.
+        Assert.Equal(Expected().Select(v => 2 * v - 1000), Opened(scaled));
+        fit.Open(scaled);
+        Assert.Equal(5.0, fit.PixelSizeX);
     }
 
     [Fact]
@@ -165,6 +172,22 @@ public class StarManagerTests : IDisposable
         Assert.Equal(0.25f, normalised.Min[0], 4);
         Assert.Equal(3028f / 4000, normalised.Max[0], 4);
         Assert.Equal(mean / 4000, normalised.Mean[0], 4);
+        raw.ToGray();
+        Assert.Equal(1000f, raw.Min[0]);
+
+        // Each plane's mean is over that plane's own pixels (a 24-bit bitmap holds blue, green, red).
+        var bmp = new Bitmap(3, 2);
+        using (var g = Graphics.FromImage(bmp)) g.Clear(Color.FromArgb(200, 100, 90));
+        float[] planes = { 90 / 255f, 100 / 255f, 200 / 255f };
+        var rgb = new RawImage(bmp);
+        var rgbFloat = new FloatImage(bmp);
+        for (int n = 0; n < 3; n++)
+        {
+            Assert.Equal(planes[n], rgb.Mean[n], 3);
+            Assert.Equal(planes[n], new RawImage(rgb).Mean[n], 3);
+            Assert.Equal(planes[n], rgbFloat.Mean[n], 3);
+            Assert.Equal(planes[n], ((RawImage)rgb.Clone(new Rectangle(1, 0, 2, 2))).Mean[n], 3);
+        }
     }
 
     [Fact]

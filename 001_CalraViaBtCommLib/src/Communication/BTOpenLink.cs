@@ -121,7 +121,9 @@ namespace CalraVia.BtCommLib.Communication
             theModeInt = theMode;
             // Must be set before doConnect, which picks the channel frame from this mode.
             m_chanMode = theModeInt;
-            
+            // A new connection gets its own reader: the old reader and socket go first.
+            stopReadLoop();
+            if (m_openCli != null) m_openCli.Close();
             m_openCli = new TcpClient();
             
             try
