@@ -21,8 +21,9 @@ public class GatewayTests : IDisposable
 
     void StartGateway(int onPort)
     {
+        // Its own working folder: UpdaterTests, run alongside, changes and deletes the process-wide one.
         string script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/openwebnet_gateway.py"));
-        gateway = Process.Start(new ProcessStartInfo("python3", "\"" + script + "\" " + onPort) { UseShellExecute = false, RedirectStandardOutput = true });
+        gateway = Process.Start(new ProcessStartInfo("python3", "\"" + script + "\" " + onPort) { UseShellExecute = false, RedirectStandardOutput = true, WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory });
         port = int.Parse(gateway.StandardOutput.ReadLine());
     }
 
