@@ -8,6 +8,8 @@ Imports VikingSetting
 ''' The main window made as the program makes it, from the profile file in the program's folder.
 ''' Message boxes it opens are closed and their texts kept in Avvisi.
 ''' </summary>
+' One collection with StelleTests: Mono's forms take one thread at a time.
+<Collection("Forms")>
 Public Class MainWindowTests
     Implements IDisposable
 

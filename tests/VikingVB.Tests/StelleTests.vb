@@ -1,6 +1,7 @@
 Imports StarManager
 Imports VoyagerCommon
 
+<Collection("Forms")>
 Public Class StelleTests
 
     ''' <summary>
