@@ -228,7 +228,7 @@ namespace CalraVia.BtCommLib.Communication
                     }
                 }
             }
-            if (m_chanMode == ConnMode.CMD_ASY)
+            if (m_chanMode == ConnMode.CMD_ASY && retVal)
             {   // Asyncronus modality: NO ACK expected
                 retVal = true;
             }
