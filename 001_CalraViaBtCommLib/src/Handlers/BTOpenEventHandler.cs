@@ -48,10 +48,16 @@ namespace CalraVia.BtCommLib.Handlers
         {
             object r = null;
             BTOpenMessage lMessage = opa.FromFrameToMsg(theFrame);
-            // The frame's MsgType must be a key in typDic or the indexer throws
-            // KeyNotFoundException; the mapped type needs a public parameterless constructor,
+            // The frame's MsgType must be a key in typDic, else null is returned;
+            // the mapped type needs a public parameterless constructor,
             // otherwise null is returned.
-            ConstructorInfo constructor = typDic[lMessage.MsgType].GetConstructor(Type.EmptyTypes);
+            Type msgType;
+            if (!typDic.TryGetValue(lMessage.MsgType, out msgType))
+            {
+                logger.Error("Ubale to convert frame to Object fo frame : " + theFrame);
+                return null;
+            }
+            ConstructorInfo constructor = msgType.GetConstructor(Type.EmptyTypes);
             if (constructor != null)
             {
                 r = constructor.Invoke(null);
