@@ -499,6 +499,12 @@ namespace StarManager
 		{
 			Dispose();
 
+			this.width = data.GetLength(0);
+			this.height = data.GetLength(1);
+			this.colorPlanes = 1;
+			this.stride = this.width;
+			this.count = this.width*this.height;
+
 			max = new float[this.colorPlanes];
 			min = new float[this.colorPlanes];
 			mean = new float[this.colorPlanes];
@@ -784,8 +790,8 @@ namespace StarManager
 					}
 					if (img.colorPlanes > colorPlanes)
 						n+=2;
-					n+=l;
 				}
+				n+=l;
 			}
 		}
 
@@ -913,28 +919,35 @@ namespace StarManager
 			int j,k,l;
 			l=0;
 			int x,c;
+			float[] fd = (float[])F.data.Clone();
 			for (;i<(int)this.Height;i++)
 			{
-				int per = (i-despl.Y)*(int)width;
+				int per = (i-despl.Y)*stride;
 				j=0;
 				for (;j<(int)this.Width;j++)
 				{
-					if ((j-despl.X>=0) && (j-despl.X<this.Width) && (i-despl.Y>=0 && (i-despl.Y)<(int)this.Height))
-						F.data[l]+=data[per+(j-despl.X)];
-					l++;
+					for (int p=0;p<colorPlanes;p++)
+					{
+						if ((j-despl.X>=0) && (j-despl.X<this.Width) && (i-despl.Y>=0 && (i-despl.Y)<(int)this.Height))
+							fd[l]+=data[per+(j-despl.X)*colorPlanes+p];
+						l++;
+					}
 				}
 			}
 			x=0;
 			c=0;
 			for (;x<height;x++)
 			{
-				int per=(x+dest.Y)*width;
+				int per=(x+dest.Y)*stride;
 				k=0;
 				for (; k<width;k++)
 				{
-					if ((k+dest.X>=0) && (k+dest.X<width) && ((x+dest.Y)>=0 && (x+dest.Y)<height))
-						this.data[per+(k+dest.X)]=F.data[c];
-					c++;
+					for (int p=0;p<colorPlanes;p++)
+					{
+						if ((k+dest.X>=0) && (k+dest.X<width) && ((x+dest.Y)>=0 && (x+dest.Y)<height))
+							this.data[per+(k+dest.X)*colorPlanes+p]=fd[c];
+						c++;
+					}
 				}
 			}
 		}
@@ -1011,7 +1024,7 @@ namespace StarManager
 			for(i=0;i<colorPlanes;i++)
 			{
 				low[i]=Math.Max(min[i],mean[i]-stddev[i]*fmin);
-				high[i]=Math.Max(max[i],mean[i]-stddev[i]*fmax);
+				high[i]=Math.Min(max[i],mean[i]+stddev[i]*fmax);
 				scale[i]=high[i]-low[i];
 			}
 			j=0;l=0;
@@ -1122,8 +1135,8 @@ namespace StarManager
 			}
 			for (i=0;i<colorPlanes;i++)
 			{
-				this.mean[i]=this.sum[i]/count;
-				sum2[i]=sum2[i]/count-this.mean[i]*this.mean[i];
+				this.mean[i]=this.sum[i]/(width*height);
+				sum2[i]=sum2[i]/(width*height)-this.mean[i]*this.mean[i];
 				this.stddev[i]=(float)Math.Sqrt(sum2[i]);
 			}
 		}
