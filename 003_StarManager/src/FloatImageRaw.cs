@@ -364,14 +364,13 @@ namespace StarManager
             int dstOffset = iData.Stride - width * 3;
 
             ptr = (byte*)iData.Scan0.ToPointer();
-            float deComp = 1f / 65535f;
             for (row = 0, k = 0; row < height; row++)
             {
                 for (col = 0; col < width; col++)
                 {
                     for (i = 0; i < colorPlanes;)
                     {
-                        val = ptr[i] / 255f * deComp;
+                        val = ptr[i] / 255f;
 
                         imageData[k] = val;
 
@@ -780,8 +779,8 @@ namespace StarManager
                     {
                         imgSrc += 2;
                     }
-                    imgSrc += extraWidth;
                 }
+                imgSrc += extraWidth;
             }
         }
 
@@ -904,12 +903,12 @@ namespace StarManager
             int pos = 0;
             for (; row < height; row++)
             {
-                int Fdesplp = (row - despl.Y) * width;
-                for (col = 0; col < width; col++)
+                int Fdesplp = (row - despl.Y) * stride;
+                for (col = 0; col < stride; col++)
                 {
-                    if ((col - despl.X) >= 0 && (col - despl.X) < width && (row - despl.Y) >= 0 && (row - despl.Y) < height)
+                    if ((col - despl.X * colorPlanes) >= 0 && (col - despl.X * colorPlanes) < stride && (row - despl.Y) >= 0 && (row - despl.Y) < height)
                     {
-                        F.imageData[pos] += imageData[Fdesplp + (col - despl.X)];
+                        F.imageData[pos] += imageData[Fdesplp + (col - despl.X * colorPlanes)];
                     }
                     pos++;
                 }
@@ -920,12 +919,12 @@ namespace StarManager
             int pos2 = 0;
             for (; row2 < height; row2++)
             {
-                int idst = (row2 + dest.Y) * width;
-                for (col2 = 0; col2 < width; col2++)
+                int idst = (row2 + dest.Y) * stride;
+                for (col2 = 0; col2 < stride; col2++)
                 {
-                    if ((col2 + dest.X) >= 0 && (col2 + dest.X) < width && (row2 + dest.Y) >= 0 && (row2 + dest.Y) < height)
+                    if ((col2 + dest.X * colorPlanes) >= 0 && (col2 + dest.X * colorPlanes) < stride && (row2 + dest.Y) >= 0 && (row2 + dest.Y) < height)
                     {
-                        imageData[idst + (col2 + dest.X)] = F.imageData[pos2];
+                        imageData[idst + (col2 + dest.X * colorPlanes)] = F.imageData[pos2];
                     }
                     pos2++;
                 }
@@ -1001,7 +1000,7 @@ namespace StarManager
             for (i = 0; i < colorPlanes; i++)
             {
                 min[i]=Math.Max(minVal[i], (aveVal[i] - stdVal[i] * fmin));
-                max[i]=Math.Max(maxVal[i], (aveVal[i] - stdVal[i] * fmax));
+                max[i]=Math.Min(maxVal[i], (aveVal[i] + stdVal[i] * fmax));
                 f[i] = max[i] - min[i];
             }
 
@@ -1116,7 +1115,7 @@ namespace StarManager
                 }
             }
 
-            l = count;
+            l = width * height;
             for (j = 0; j < colorPlanes; j++)
             {
                 aveVal[j] = sumVal[j] / l;
