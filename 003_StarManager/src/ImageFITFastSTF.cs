@@ -319,7 +319,7 @@ namespace StarManager
                             int hour = 0;
                             int min = 0;
                             int sec = 0;
-                            if (inString.Length == 19)
+                            if (inString.Length >= 19)
                             {
                                 hour = int.Parse(inString.Substring(11, 2));
                                 min = int.Parse(inString.Substring(14, 2));
@@ -610,7 +610,7 @@ namespace StarManager
                                 buffer = new byte[k];
                                 image.SetImageSum(0.0f);
                                 image.SetImageMean(0.0f);
-                                image.SetImageMin(255.0f);
+                                image.SetImageMin(float.MaxValue);
                                 image.SetImageMax(0.0f);
 
                                 m0 = 0;
@@ -645,7 +645,9 @@ namespace StarManager
                                         }
                                         else if (k == 4)
                                         {
-                                            val = fr.ReadInt32();
+                                            buffer = fr.ReadBytes(k);
+                                            Array.Reverse(buffer);
+                                            val = BitConverter.ToInt32(buffer, 0);
                                         }
                                         else
                                         {
@@ -680,7 +682,7 @@ namespace StarManager
                     }
                     catch (Exception)
                     {
-                        lopen = true;
+                        lopen = false;
                     }
                     fr.Close();
                     fit.Close();
@@ -730,7 +732,6 @@ namespace StarManager
                 while (reader.Read(headerItem, 0, 80) == 80)
                 {
                     FITheaderItem item = new FITheaderItem(headerItem);
-                    if (item.name == "SIMPLE") continue;
                     if (_fitHeader.Count == 0 && item.name != FitsKeywords.SIMPLE) break;
                     _fitHeader.Add(item);
                     if (item.name == FitsKeywords.END) break;
@@ -755,7 +756,6 @@ namespace StarManager
                 while (reader.Read(headerItem, 0, 80) == 80)
                 {
                     FITheaderItem item = new FITheaderItem(headerItem);
-                    if (item.name == "SIMPLE") continue;
                     if (_fitHeader.Count == 0 && item.name != FitsKeywords.SIMPLE) break;
                     _fitHeader.Add(item);
                     if (item.name == FitsKeywords.END) break;
@@ -1113,7 +1113,7 @@ namespace StarManager
                         }
                         catch (Exception)
                         {
-                            lopen = true;
+                            lopen = false;
                         }
                         fit.Close();
                     }
@@ -1290,6 +1290,11 @@ namespace StarManager
                                         }
                                     }
                                     int imgsize = Cols * Rows;
+                                    double mean = moy / imgsize;
+                                    for (cpt = 0; cpt < imgsize; cpt++)
+                                    {
+                                        e0 += (image.Data[cpt] - mean) * (image.Data[cpt] - mean);
+                                    }
                                     image.SetImageMax((float)max);
                                     image.SetImageMin((float)min);
                                     image.SetImageSum((float)moy);
@@ -1301,7 +1306,7 @@ namespace StarManager
                         }
                         catch (Exception)
                         {
-                            lopen = true;
+                            lopen = false;
                         }
                         fit.Close();
                     }
@@ -1454,7 +1459,7 @@ namespace StarManager
                         }
                         catch (Exception)
                         {
-                            lopen = true;
+                            lopen = false;
                         }
                         fit.Close();
                     }
