@@ -289,7 +289,7 @@ namespace StarManager
                             int mo = int.Parse(s.Substring(5, 2));
                             int dd = int.Parse(s.Substring(8, 2));
                             hh = 0; mm = 0; ss = 0;
-                            if (s.Length == 19)
+                            if (s.Length >= 19)
                             {
                                 hh = int.Parse(s.Substring(11, 2));
                                 mm = int.Parse(s.Substring(14, 2));
