@@ -465,6 +465,11 @@ namespace StarManager
         public void FromMaximArray(ref float[,] data)
         {
             Dispose();
+            width = data.GetLength(0);
+            height = data.GetLength(1);
+            colorPlanes = 1;
+            stride = width;
+            count = width * height;
             minVal = new float[colorPlanes];
             maxVal = new float[colorPlanes];
             aveVal = new float[colorPlanes];
@@ -532,7 +537,7 @@ namespace StarManager
                 minVal[i] = float.MaxValue;
             }
 
-            float sqr = 0;
+            float[] sqr = new float[colorPlanes];
             float val;
             i = 0;
             for (j = 0; j < width * height; j++)
@@ -543,7 +548,7 @@ namespace StarManager
                     
                     imageData[i] = val;
 
-                    sqr += val * val;
+                    sqr[k] += val * val;
 
                     // calculate maximum value for channel
                     if (val > maxVal[k])
@@ -562,8 +567,8 @@ namespace StarManager
             }
             for (i = 0; i < colorPlanes; i++)
             {
-                aveVal[i] = sumVal[i] / count;
-                stdVal[i] = (float)Math.Sqrt(count * sqr - sumVal[i] * sumVal[i]) / count;
+                aveVal[i] = sumVal[i] / (width * height);
+                stdVal[i] = (float)Math.Sqrt((width * height) * sqr[i] - sumVal[i] * sumVal[i]) / (width * height);
             }
         }
 
@@ -901,6 +906,7 @@ namespace StarManager
         {
             int row = 0, col;
             int pos = 0;
+            float[] fd = (float[])F.imageData.Clone();
             for (; row < height; row++)
             {
                 int Fdesplp = (row - despl.Y) * stride;
@@ -908,7 +914,7 @@ namespace StarManager
                 {
                     if ((col - despl.X * colorPlanes) >= 0 && (col - despl.X * colorPlanes) < stride && (row - despl.Y) >= 0 && (row - despl.Y) < height)
                     {
-                        F.imageData[pos] += imageData[Fdesplp + (col - despl.X * colorPlanes)];
+                        fd[pos] += imageData[Fdesplp + (col - despl.X * colorPlanes)];
                     }
                     pos++;
                 }
@@ -924,7 +930,7 @@ namespace StarManager
                 {
                     if ((col2 + dest.X * colorPlanes) >= 0 && (col2 + dest.X * colorPlanes) < stride && (row2 + dest.Y) >= 0 && (row2 + dest.Y) < height)
                     {
-                        imageData[idst + (col2 + dest.X * colorPlanes)] = F.imageData[pos2];
+                        imageData[idst + (col2 + dest.X * colorPlanes)] = fd[pos2];
                     }
                     pos2++;
                 }

@@ -1004,8 +1004,8 @@ namespace StarManager
                     }
                     if(img.m_ColorPlanes > m_ColorPlanes)
                         p += 2;
-                    p += w;
                 }
+                p += w;
             }
         }  
 
@@ -1090,24 +1090,25 @@ namespace StarManager
         {
             int i, j;
             int k = 0;
+            float[] fd = (float[])F.Data.Clone();
             for (i = 0; i < m_Height; ++i)
             {
-                int idx1 = (i - despl.Y) * m_Width;
-                for (j = 0; j< m_Width; ++j)
+                int idx1 = (i - despl.Y) * m_Stride;
+                for (j = 0; j< m_Stride; ++j)
                 {
-                    if(j - despl.X >= 0 && j - despl.X< m_Width && i - despl.Y >= 0 && i - despl.Y < m_Height)
-                        F.Data[k] += m_Data[idx1 + (j - despl.X)];
+                    if(j - despl.X * m_ColorPlanes >= 0 && j - despl.X * m_ColorPlanes < m_Stride && i - despl.Y >= 0 && i - despl.Y < m_Height)
+                        fd[k] += m_Data[idx1 + (j - despl.X * m_ColorPlanes)];
                     ++k;
                 }
             }
             k = 0;
             for (i = 0; i < m_Height; ++i)
             {
-                int idx1 = (i + dest.Y) * m_Width;
-                for (j = 0; j< m_Width; ++j)
+                int idx1 = (i + dest.Y) * m_Stride;
+                for (j = 0; j< m_Stride; ++j)
                 {
-                    if(j + dest.X >= 0 && j + dest.X< m_Width && i + dest.Y >= 0 && i + dest.Y < m_Height)
-                        m_Data[idx1 + (j + dest.X)]  = F.Data[k];
+                    if(j + dest.X * m_ColorPlanes >= 0 && j + dest.X * m_ColorPlanes < m_Stride && i + dest.Y >= 0 && i + dest.Y < m_Height)
+                        m_Data[idx1 + (j + dest.X * m_ColorPlanes)]  = fd[k];
                     ++k;
                 }
             }
