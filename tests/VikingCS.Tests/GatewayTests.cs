@@ -85,10 +85,13 @@ public class GatewayTests : IDisposable
     public void TypedRequestGetsATypedReply()
     {
         Connect("RW", port);
-        chan.HandleEvent("EventStatusDimension", typeof(DefaultMsgEventStatusDimension));
         Assert.Equal(0, chan.Send(new DefaultMsgRequestWriteDimension { Who = "4", Where = "1", Dimension = "14", DimValues = new[] { "0215", "3" } }).ErrCode);
 
         List<object> reply;
+        // A reply frame of a kind that no handler is registered for is left out.
+        Assert.Equal(0, chan.Send(new DefaultMsgRequestDimension { Who = "4", Where = "1", Dimension = "14" }, out reply).ErrCode);
+        Assert.Empty(reply);
+        chan.HandleEvent("EventStatusDimension", typeof(DefaultMsgEventStatusDimension));
         Assert.Equal(0, chan.Send(new DefaultMsgRequestDimension { Who = "4", Where = "1", Dimension = "14" }, out reply).ErrCode);
         var dim = Assert.IsType<DefaultMsgEventStatusDimension>(Assert.Single(reply));
         Assert.Equal(new[] { "0215", "3" }, dim.DimValues);

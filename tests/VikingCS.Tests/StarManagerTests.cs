@@ -110,7 +110,7 @@ public class StarManagerTests : IDisposable
     public void OpensFilesWrittenByOthers()
     {
         var comments = Enumerable.Range(0, 40).Select(i => "COMMENT written by the test " + i);
-        string u16 = WriteFits("u16.fit", 16, comments.Concat(new[] { "BZERO   =                32768", "EXPTIME =                  120", "OBJECT  = 'NGC 7000'" }),
+        string u16 = WriteFits("u16.fit", 16, comments.Concat(new[] { "BZERO   =                32768", "EXPTIME =                  120", "OBJECT  = 'NGC 7000'", "DATE-OBS= '2016-08-28T02:38:28.014'" }),
             (x, y) => BigEndian(BitConverter.GetBytes((short)(Pixel(x, y) - 32768))));
         string i32 = WriteFits("i32.fit", 32, new string[0], (x, y) => BigEndian(BitConverter.GetBytes(Pixel(x, y) * 1000)));
         string f32 = WriteFits("f32.fit", -32, new string[0], (x, y) => BigEndian(BitConverter.GetBytes(Pixel(x, y) + 0.25f)));
@@ -123,6 +123,7 @@ public class StarManagerTests : IDisposable
         fit.Open(u16);
         Assert.Equal("NGC 7000", fit.Object);
         Assert.Equal(120.0, fit.Exposure);
+        Assert.Equal(new DateTime(2016, 8, 28, 2, 38, 28), fit.DateObs);
         Assert.Equal(1000f, fit.image.Min[0]);
         Assert.Equal(3028f, fit.image.Max[0]);
 
@@ -181,12 +182,50 @@ public class StarManagerTests : IDisposable
         float[] planes = { 90 / 255f, 100 / 255f, 200 / 255f };
         var rgb = new RawImage(bmp);
         var rgbFloat = new FloatImage(bmp);
+        var rgbFloatRaw = new FloatImageRaw(bmp);
+        rgbFloat.GetInfo();
+        rgbFloatRaw.GetInfo();
         for (int n = 0; n < 3; n++)
         {
             Assert.Equal(planes[n], rgb.Mean[n], 3);
             Assert.Equal(planes[n], new RawImage(rgb).Mean[n], 3);
+            Assert.Equal(planes[n], new FloatImageRaw(rgb).Mean[n], 3);
             Assert.Equal(planes[n], rgbFloat.Mean[n], 3);
+            Assert.Equal(planes[n], rgbFloatRaw.Mean[n], 3);
             Assert.Equal(planes[n], ((RawImage)rgb.Clone(new Rectangle(1, 0, 2, 2))).Mean[n], 3);
+        }
+    }
+
+    [Fact]
+    public void ColourImagesArePastedAndShiftedPlaneByPlane()
+    {
+        var bmp = new Bitmap(4, 2);
+        bmp.SetPixel(1, 0, Color.White);
+        bmp.SetPixel(2, 1, Color.FromArgb(51, 102, 153));
+        int white = Color.White.ToArgb(), blue = Color.FromArgb(51, 102, 153).ToArgb();
+        // Pasted into a narrower image: each row is cut at its right edge.
+        var pasted = new Func<Bitmap>[]
+        {
+            () => { var img = new FloatImage(3, 2); img.DrawImage(bmp, 0, 0); return img.ToBitmap(); },
+            () => { var img = new FloatImageRaw(3, 2); img.DrawImage(bmp, 0, 0); return img.ToBitmap(); },
+            () => { var img = new RawImage(3, 2); img.DrawImage(bmp, 0, 0); return img.ToBitmap(); },
+        };
+        // Added to itself one pixel to the right.
+        var shifted = new Func<Bitmap>[]
+        {
+            () => { var img = new FloatImage(bmp); img.Add(bmp, new Point(1, 0), new Point(0, 0)); return img.ToBitmap(); },
+            () => { var img = new FloatImageRaw(bmp); img.Add(bmp, new Point(1, 0), new Point(0, 0)); return img.ToBitmap(); },
+            () => { var img = new RawImage(bmp); img.Add(bmp, new Point(1, 0), new Point(0, 0)); return img.ToBitmap(); },
+        };
+        foreach (Bitmap result in pasted.Select(f => f()))
+        {
+            Assert.Equal(white, result.GetPixel(1, 0).ToArgb());
+            Assert.Equal(blue, result.GetPixel(2, 1).ToArgb());
+        }
+        foreach (Bitmap result in shifted.Select(f => f()))
+        {
+            Assert.Equal(white, result.GetPixel(2, 0).ToArgb());
+            Assert.Equal(blue, result.GetPixel(3, 1).ToArgb());
         }
     }
 
