@@ -12,9 +12,9 @@ Imports VoyagerCommon.Utility
 Friend Class Connettore
 
     ''' <summary>
-    ''' Why the last aao failed.
+    ''' Why the last Apri failed.
     ''' </summary>
-    Public aai As String = String.Empty
+    Public UltimoErrore As String = String.Empty
 
     Private mLog As Logger
     Private mDebug As Boolean
@@ -23,7 +23,7 @@ Friend Class Connettore
     Private mRicevitore As [Delegate]
     Private mAscolto As TcpListener
 
-    Public Function aao(_Log As Logger, porta As Integer, debug As Boolean, finestra As IntPtr, messaggio As Integer, ricevitore As Object) As Boolean
+    Public Function Apri(_Log As Logger, porta As Integer, debug As Boolean, finestra As IntPtr, messaggio As Integer, ricevitore As Object) As Boolean
         Try
             mLog = _Log
             mDebug = debug
@@ -35,11 +35,11 @@ Friend Class Connettore
             AddHandler mFinestra.HandleDestroyed, AddressOf Chiudi
             Dim t As New Thread(AddressOf Accetta) With {.IsBackground = True}
             t.Start()
-            mLog.ScrivoLogger(Logger.Livello.INFO, "Connettore in ascolto sulla porta " & porta, "Connettore", "aao")
+            mLog.ScrivoLogger(Logger.Livello.INFO, "Connettore in ascolto sulla porta " & porta, "Connettore", "Apri")
             Return True
         Catch ex As Exception
-            aai = ex.Message
-            mLog.ScrivoLogger(Logger.Livello.CRITICAL, "Connettore non aperto sulla porta " & porta & ": " & ex.Message, "Connettore", "aao")
+            UltimoErrore = ex.Message
+            mLog.ScrivoLogger(Logger.Livello.CRITICAL, "Connettore non aperto sulla porta " & porta & ": " & ex.Message, "Connettore", "Apri")
             Return False
         End Try
     End Function

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Type of the unused field dg.ajf.
+''' Type of the unused field FinestraPrincipale.ajf.
 ''' </summary>
 Friend Class az
 End Class

@@ -3,7 +3,7 @@ Imports ASCOM.Utilities
 
 #End Region
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>
@@ -16,7 +16,7 @@ Partial Public NotInheritable Class dg
     Private Sub bje()
         ' Only the exact Demo value takes the demo route. Every other value, including one added
         ' to the enumeration later, falls through to the reduced layout.
-        If an.ol.adu = ci.cj.Demo Then
+        If Programma.Opzioni.adu = ci.cj.Demo Then
             'demo configuration
             bkf()
             ' Returning here means the demo layout gets none of the enabling or hiding below.

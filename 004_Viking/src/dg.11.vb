@@ -1,4 +1,4 @@
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Public NotInheritable Class dg
     Private Sub PostOperControls()
         ' In demo mode none of the settings below are applied. The demo layout depends entirely on
         ' PostDemoControls, so any control it should hide must be handled there.
-        If an.ol.adu = ci.cj.Demo Then
+        If Programma.Opzioni.adu = ci.cj.Demo Then
             PostDemoControls()
             Return
         End If

@@ -2,13 +2,13 @@ Imports ASCOM
 Imports ASCOM.DriverAccess
 Imports ASCOM.Utilities
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
 #Region "Gestione demo mode"
     ''' <summary>
     ''' Switches the window between the Demo layout and the full device layout. The only input is
-    ''' an.ol.adu. No device connection state is read here, so the result is the same whether or not
+    ''' Programma.Opzioni.adu. No device connection state is read here, so the result is the same whether or not
     ''' any device is connected. Every assignment sets a constant, so calling this twice in the same
     ''' mode gives the same result. Windows Forms controls must be changed on the thread that
     ''' created them, so this has to run on the UI thread.
@@ -17,7 +17,7 @@ Partial Public NotInheritable Class dg
 
         ' This is an exact match on ci.cj.Demo only. Every other value of adu takes the Else
         ' branch and gets the full layout.
-        If (an.ol.adu = ci.cj.Demo) Then
+        If (Programma.Opzioni.adu = ci.cj.Demo) Then
             ' In Demo mode, bkk is the whole job. Nothing here undoes what the Else branch set on
             ' an earlier call, so going from the full layout back to Demo depends entirely on what
             ' bkk sets.

@@ -1,4 +1,4 @@
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
 #Region "Miscellaneous"
@@ -10,7 +10,7 @@ Partial Public NotInheritable Class dg
     Private Sub bjk()
         'NON METTERE ENABLE PER DEBUG ma INVISIBLE....SOLO IN COLLAUDO
 
-        If (an.ol.adu = ci.cj.Demo) Then
+        If (Programma.Opzioni.adu = ci.cj.Demo) Then
 
             ' The Else branch is skipped entirely here, so none of the visibility choices below
             ' apply to the demo layout, and editing them has no effect in demo.

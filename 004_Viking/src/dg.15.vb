@@ -1,4 +1,4 @@
-Partial Class dg
+Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
@@ -11,7 +11,7 @@ Partial Class dg
         ' only in demo mode, and there nothing below executes. That means bil is skipped and the
         ' four controls are not enabled by this method. Their Enabled state in demo mode is
         ' whatever bkm or the designer leaves.
-        If an.ol.adu = ci.cj.Demo Then Call bkm() : Exit Sub
+        If Programma.Opzioni.adu = ci.cj.Demo Then Call bkm() : Exit Sub
         ' bil runs before any Visible assignment. So for every control listed below, the value set
         ' here replaces whatever bil leaves.
         bil()

@@ -1,4 +1,4 @@
-Partial Class dg
+Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Class dg
         ' The demo check comes before anything else, so in demo mode none of the Enabled or
         ' Visible assignments below run. Those controls keep whatever state they had or whatever
         ' bkp gives them.
-        If (an.ol.adu = ci.cj.Demo) Then
+        If (Programma.Opzioni.adu = ci.cj.Demo) Then
             ' The Return is needed: without it, demo mode would fall through into the assignments
             ' below.
             Me.bkp()

@@ -1,4 +1,4 @@
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
 #Region "Demo"
@@ -12,7 +12,7 @@ Partial Public NotInheritable Class dg
         ' Demo mode exits right here, so it skips LoadTelescopes, leaves s1 to s4 as they were,
         ' and applies none of the visibility settings below. Anything that must also hold in demo
         ' mode has to be set up in demoModeON or before this line.
-        If an.ol.adu = ci.cj.Demo Then demoModeON() : Exit Sub
+        If Programma.Opzioni.adu = ci.cj.Demo Then demoModeON() : Exit Sub
         ' The telescopes are only loaded here, not connected. The switches are enabled on the next
         ' line, after loading has returned.
         LoadTelescopes()

@@ -3,7 +3,7 @@ Imports ASCOM
 Imports System.ServiceModel
 Imports VoyagerCommon.Utility
 
-Partial Public Class dg
+Partial Public Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
 

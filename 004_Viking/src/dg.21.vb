@@ -2,7 +2,7 @@ Imports System.Net.Sockets
 Imports ASCOM.Utilities
 Imports VikingSetting
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
 #Region " global   statos "
@@ -520,4 +520,4 @@ Partial Public NotInheritable Class dg
 #End Region
 
 
-End Class ' class dg form
+End Class ' class FinestraPrincipale form

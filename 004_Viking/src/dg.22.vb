@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>

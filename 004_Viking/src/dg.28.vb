@@ -1,7 +1,7 @@
 Imports VikingSetting
 Imports System.Environment
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Partial Public Class dg
+Partial Public Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

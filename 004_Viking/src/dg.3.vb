@@ -1,6 +1,6 @@
 Imports VoyagerCommon
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
 

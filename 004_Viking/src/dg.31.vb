@@ -1,4 +1,4 @@
-Partial NotInheritable Class dg
+Partial NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
 #Region "Metodi di appoggio"

@@ -3,7 +3,7 @@ Imports CalraVia.BtCommLib
 Imports System.ServiceModel
 Imports VikingSetting.DataModels
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

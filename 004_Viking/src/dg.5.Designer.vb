@@ -1,4 +1,4 @@
-NotInheritable Partial Class dg
+NotInheritable Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents lblupsActiveMinutes As System.Windows.Forms.Label

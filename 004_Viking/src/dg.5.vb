@@ -2,7 +2,7 @@ Imports CalraVia.BtCommLib
 Imports VoyagerCommon
 Imports VoyagerCommon.Utility
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
 #Region "Sub ..."

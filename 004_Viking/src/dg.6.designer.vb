@@ -1,4 +1,4 @@
-Partial Class dg
+Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents dgSBsaturationPS As System.Windows.Forms.TextBox

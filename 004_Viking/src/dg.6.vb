@@ -2,7 +2,7 @@ Imports VoyagerCommon
 Imports VoyagerCommon.Utility.Logger
 Imports System.Math
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>

@@ -4,7 +4,7 @@ Imports ASCOM.DriverAccess
 Imports System.Net.Sockets
 #End Region
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>

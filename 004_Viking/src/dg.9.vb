@@ -1,4 +1,4 @@
-Partial Class dg
+Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Class dg
     Private Sub bjd()
         ' In demo mode this method enables nothing and sets no visibility itself. The controls
         ' below keep whatever state they had unless bke changes them.
-        If an.ol.adu = ci.cj.Demo Then
+        If Programma.Opzioni.adu = ci.cj.Demo Then
             ' The early exit is needed. Without it, the non-demo enable and visibility settings
             ' below would also run in demo mode.
             bke()

@@ -1,6 +1,6 @@
 ' Controls of the main window, created by InitializeComponent: each panel stands at (12, 68) and the
 ' panel buttons on top bring their panel to the front; the settings panel shows at start.
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
 
     Friend WithEvents m_CONF_ChkAutoStart As System.Windows.Forms.CheckBox
     Friend WithEvents m_btnCONF_SETTING_ADDTOOLBAR_DBEVENT As System.Windows.Forms.Button
@@ -2508,7 +2508,7 @@ Partial Public NotInheritable Class dg
         Me.m_pnlCommands.Controls.Add(Me.m_btnMultiCmdClear)
         Me.m_pnlSettings.BringToFront()
         Me.ClientSize = New System.Drawing.Size(1024, 640)
-        Me.Name = "dg"
+        Me.Name = "FinestraPrincipale"
         Me.ResumeLayout(False)
     End Sub
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     Private ajd As System.Threading.Thread

@@ -1,6 +1,6 @@
 Imports VoyagerCommon.Utility
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
 
     ''' <summary>
     ''' Called with Nothing before the language is known, so at the start there is nothing to change.
@@ -11,22 +11,22 @@ Partial Public NotInheritable Class dg
     ''' <summary>
     ''' No events are defined for the events panel yet.
     ''' </summary>
-    Private Sub blm()
+    Private Sub AggiungiEventiVoyager()
     End Sub
 
     ''' <summary>
-    ''' Listens to the connector's callback: packets come to bin on the window's thread.
+    ''' Listens to the connector's callback: packets come to RiceviPacchetto on the window's thread.
     ''' </summary>
-    Private Sub bik()
-        an.ou = New Action(Of Integer, String)(AddressOf bin)
+    Private Sub AscoltaConnettore()
+        Programma.RicevitorePacchetti = New Action(Of Integer, String)(AddressOf RiceviPacchetto)
     End Sub
 
     ''' <summary>
     ''' Selects the board kind in the combo (items are found by their number) and shows the VM140 and
     ''' 8055 model groups only for those boards.
     ''' </summary>
-    Private Sub bik(tipo As Integer)
-        For Each voce As ck In m_cmbSubSystem.Items
+    Private Sub MostraTipoScheda(tipo As Integer)
+        For Each voce As VoceCombo In m_cmbSubSystem.Items
             If voce.Numero = tipo Then m_cmbSubSystem.SelectedItem = voce
         Next
         m_grpCONF_ModelloVM140.Visible = (tipo = IRelayBoard.BoardType.VellemanVM140)
@@ -51,31 +51,31 @@ Partial Public NotInheritable Class dg
     ''' <summary>
     ''' The program puts nothing in the tray.
     ''' </summary>
-    Private Sub ble()
+    Private Sub CaricaTray()
     End Sub
 
     ''' <summary>
     ''' Database initialisation: the program's only store is the settings profile; when its file is
     ''' missing it is written with the values in use.
     ''' </summary>
-    Private Sub blj()
-        If Not IO.File.Exists(an.FileProfilo) Then VikingSetting.SettingProfileREL.SaveSettingProfile(an.no, an.FileProfilo, an.nz)
+    Private Sub InizializzaArchivio()
+        If Not IO.File.Exists(Programma.FileProfilo) Then VikingSetting.SettingProfileREL.SaveSettingProfile(Programma.Log, Programma.FileProfilo, Programma.Profilo)
     End Sub
 
     ''' <summary>
     ''' Starts the server. The connector already takes the clients' packets and no board driver is in the
     ''' program, so the start is recorded in the log and in the trace view.
     ''' </summary>
-    Private Sub bqa(sender As Object, e As EventArgs)
+    Private Sub AvviaServer(sender As Object, e As EventArgs)
         Dim testo As String = "Server avviato, porta " & m_txtCONF_PortaPluginConnettore.Text
-        an.no.ScrivoLogger(Logger.Livello.INFO, testo, "dg", "bqa")
+        Programma.Log.ScrivoLogger(Logger.Livello.INFO, testo, "FinestraPrincipale", "AvviaServer")
         m_rtbTRACE.AppendText(testo & vbLf)
     End Sub
 
     ''' <summary>
     ''' Message 65285 from the connector: the packet is shown in the trace view.
     ''' </summary>
-    Private Sub bin(messaggio As Integer, pacchetto As String)
+    Private Sub RiceviPacchetto(messaggio As Integer, pacchetto As String)
         If messaggio = 65285 Then m_rtbTRACE.AppendText(pacchetto & vbLf)
     End Sub
 

@@ -1,7 +1,7 @@
 Imports ASCOM.Utilities
 Imports VoyagerCommon
 
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Public NotInheritable Class dg
 
         ' The demo check comes before anything else. In demo mode EseguiProceduraEquipaggiamento
         ' never runs, and this method neither enables a command nor changes a panel.
-        If an.ol.adu = ci.cj.Demo Then
+        If Programma.Opzioni.adu = ci.cj.Demo Then
 
             ImpostaInterfacciaDemo()
 

@@ -1,4 +1,4 @@
-Partial Public Class dg
+Partial Public Class FinestraPrincipale
 	Inherits Form
 
 #Region "Global Variables"
@@ -17,7 +17,7 @@ Partial Public Class dg
 		' This check must stay first. In Demo mode the method returns at once, so none of the
 		' Enabled or Visible settings below are applied. A setting that has to hold in both modes
 		' must also be made on the Demo path.
-		If an.ol.adu = ci.cj.Demo Then
+		If Programma.Opzioni.adu = ci.cj.Demo Then
 			' Exit Sub right after this call means nothing from the non-Demo path runs after it,
 			' even if the call returns normally.
 			bks()

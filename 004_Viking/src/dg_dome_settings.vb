@@ -1,4 +1,4 @@
-Partial Class dg
+Partial Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

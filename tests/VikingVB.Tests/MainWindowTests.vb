@@ -61,7 +61,7 @@ Public Class MainWindowTests
             .SETTING_Event_B_Ingresso = 16, .SETTING_Event_B_Tempo = 90, .SETTING_MyHome_Out_Presente_2 = True, .SETTING_MyHome_In_Presente_1 = True,
             .SETTING_Lingua = "ENG", .SETTING_Server_AvvioAutomatico = False, .SETTING_MonitorZoom = 40, .SETTING_TimeoutExecRemoteCmd = 25}
         Assert.True(SettingProfileREL.SaveSettingProfile(Nothing, FileProfilo, p))
-        Using f As New dg
+        Using f As New FinestraPrincipale
             f.Show()
             Assert.Equal("VellemanVM140", C(Of ComboBox)(f, "m_cmbSubSystem").SelectedItem.ToString)
             Assert.True(C(Of GroupBox)(f, "m_grpCONF_ModelloVM140").Visible)
@@ -97,7 +97,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub WithoutAProfileTheWindowShowsTheDefaultsAndWritesThem()
         Dim predefinito As New SettingProfileREL
-        Using f As New dg
+        Using f As New FinestraPrincipale
             f.Show()
             Assert.Equal(String.Empty, C(Of ComboBox)(f, "m_cmbSubSystem").SelectedItem.ToString)
             Assert.Equal(predefinito.SETTING_DAEnetIP4_IP, Testo(f, "m_txtConfDAEnetIP4_IP"))
@@ -113,14 +113,14 @@ Public Class MainWindowTests
     <Fact>
     Public Sub CaptionsFollowTheLanguageOfTheProfile()
         SettingProfileREL.SaveSettingProfile(Nothing, FileProfilo, New SettingProfileREL With {.SETTING_Lingua = "ITA"})
-        Using f As New dg
+        Using f As New FinestraPrincipale
             Assert.True(C(Of RadioButton)(f, "m_rdbConfITA").Checked)
             Assert.Equal("Impostazioni", Testo(f, "m_btnSHOW_PANEL_SETTING"))
             Assert.Equal("Nomi dei relè", Testo(f, "m_grpCONF_NomiRele"))
             Assert.Equal("Ingresso 7", Testo(f, "m_lblSCHEDULER_INP_7"))
         End Using
         SettingProfileREL.SaveSettingProfile(Nothing, FileProfilo, New SettingProfileREL With {.SETTING_Lingua = "ENG"})
-        Using f As New dg
+        Using f As New FinestraPrincipale
             Assert.Equal("Settings", Testo(f, "m_btnSHOW_PANEL_SETTING"))
             Assert.Equal("Relay names", Testo(f, "m_grpCONF_NomiRele"))
             Assert.Equal("Input 7", Testo(f, "m_lblSCHEDULER_INP_7"))
@@ -136,7 +136,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ClientsReachTheConnectorAndTheirPacketsShowInTheTrace()
-        Using f As New dg
+        Using f As New FinestraPrincipale
             Dim porta As Integer = Integer.Parse(Testo(f, "m_txtCONF_PortaPluginConnettore"))
             Assert.Empty(Avvisi)
             Dim traccia As RichTextBox = C(Of RichTextBox)(f, "m_rtbTRACE")
@@ -153,13 +153,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ATakenPortIsReportedAndTheWindowStillOpens()
         Dim porta As Integer
-        Using f As New dg
+        Using f As New FinestraPrincipale
             porta = Integer.Parse(Testo(f, "m_txtCONF_PortaPluginConnettore"))
         End Using
         Dim occupata As New TcpListener(IPAddress.Any, porta)
         occupata.Start()
         Try
-            Using f As New dg
+            Using f As New FinestraPrincipale
                 Assert.Contains(Avvisi, Function(a) a.StartsWith("Connector error: "))
                 Assert.Equal("Viking", f.Text)
             End Using
@@ -171,12 +171,12 @@ Public Class MainWindowTests
     <Fact>
     Public Sub TheServerStartsByItselfOnlyWhenTheProfileAsks()
         SettingProfileREL.SaveSettingProfile(Nothing, FileProfilo, New SettingProfileREL With {.SETTING_Server_AvvioAutomatico = True})
-        Using f As New dg
+        Using f As New FinestraPrincipale
             Assert.True(C(Of CheckBox)(f, "m_CONF_ChkAutoStart").Checked)
             Assert.Contains("Server avviato", Testo(f, "m_rtbTRACE"))
         End Using
         SettingProfileREL.SaveSettingProfile(Nothing, FileProfilo, New SettingProfileREL With {.SETTING_Server_AvvioAutomatico = False})
-        Using f As New dg
+        Using f As New FinestraPrincipale
             Assert.DoesNotContain("Server avviato", Testo(f, "m_rtbTRACE"))
         End Using
     End Sub

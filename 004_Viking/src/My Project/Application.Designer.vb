@@ -2,7 +2,7 @@ Namespace My
     Partial Friend Class MyApplication
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.dg
+            Me.MainForm = Global.FinestraPrincipale
         End Sub
 
     End Class

@@ -5,7 +5,7 @@ Imports VikingSetting
 Imports Viking
 
 Namespace Viking
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits Form
 
     ''' <summary>
@@ -18,10 +18,10 @@ Partial Public NotInheritable Class dg
     ''' </summary>
     Private Sub bjm()
 
-        ' Demo mode is the only early exit. When an.ol.adu equals ci.cj.Demo, bkn runs and the
+        ' Demo mode is the only early exit. When Programma.Opzioni.adu equals ci.cj.Demo, bkn runs and the
         ' method returns, so bil and every assignment below are skipped. Anything demo mode needs
         ' must be set inside bkn. A line moved above this check would also run in demo mode.
-        If an.ol.adu = ci.cj.Demo Then
+        If Programma.Opzioni.adu = ci.cj.Demo Then
             bkn()
             Exit Sub
         End If

@@ -1,5 +1,5 @@
 Namespace VikingAPI.ASCOM
-Partial Public NotInheritable Class dg
+Partial Public NotInheritable Class FinestraPrincipale
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The program's worker thread: started by the main window, it serves its two queues until the program closes.
 ''' </summary>
-Friend Class aj
+Friend Class ThreadProgramma
     Inherits VoyagerCommon.Utility.VThread
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Keys of the captions in the language table (Lingue.txt), one per control or message.
 ''' </summary>
-Friend Module ch
+Friend Module NomiOggetti
     Public Const NOME_OGGETTO_system_m_btnLOGIN As String = "system_m_btnLOGIN"
     Public Const NOME_OGGETTO_system_m_btnLOGOUT As String = "system_m_btnLOGOUT"
     Public Const NOME_OGGETTO_system_m_btnSHOW_PANEL_SETTING As String = "system_m_btnSHOW_PANEL_SETTING"

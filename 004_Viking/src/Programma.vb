@@ -8,26 +8,26 @@ Imports VoyagerCommon.Utility
 ''' options, connector and worker thread. The profile, the log and the language table lie in the
 ''' program's folder.
 ''' </summary>
-Friend Module an
+Friend Module Programma
 
-    Public oa As IntPtr
-    Public nz As VikingSetting.SettingProfileREL
+    Public HandleFinestra As IntPtr
+    Public Profilo As VikingSetting.SettingProfileREL
     ''' <summary>
     ''' True while the window is being filled from the profile.
     ''' </summary>
-    Public ny As Boolean = True
+    Public InCaricamento As Boolean = True
     ''' <summary>
     ''' Instance number: 1 for the first copy of the program running on this machine, 2 for the next...
     ''' </summary>
-    Public pc As Integer
-    Public no As Logger
-    Public ol As New OpzioniProgramma
-    Public ov As New Connettore
+    Public Istanza As Integer
+    Public Log As Logger
+    Public Opzioni As New OpzioniProgramma
+    Public ConnettoreServer As New Connettore
     ''' <summary>
-    ''' Callback that receives the connector's packets on the window's thread (set by dg.bik).
+    ''' Callback that receives the connector's packets on the window's thread (set by FinestraPrincipale.AscoltaConnettore).
     ''' </summary>
-    Public ou As Object
-    Public oq As aj
+    Public RicevitorePacchetti As Object
+    Public Lavoratore As ThreadProgramma
 
     Public ReadOnly FileProfilo As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SettingProfileREL.xml")
     Private ReadOnly FileLingue As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Lingue.txt")
@@ -36,9 +36,9 @@ Friend Module an
     ''' <summary>
     ''' Takes the instance number and opens the log.
     ''' </summary>
-    Public Sub pe()
-        If pc = 0 Then pc = PrimaIstanzaLibera()
-        no = New Logger(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Viking.log"))
+    Public Sub ApriIstanza()
+        If Istanza = 0 Then Istanza = PrimaIstanzaLibera()
+        Log = New Logger(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Viking.log"))
     End Sub
 
     ''' <summary>
@@ -60,49 +60,49 @@ Friend Module an
     End Function
 
     ''' <summary>
-    ''' Loads the profile file into nz; without a readable file nz keeps its defaults.
+    ''' Loads the profile file into Profilo; without a readable file Profilo keeps its defaults.
     ''' </summary>
-    Public Sub pg()
-        Dim profilo As VikingSetting.SettingProfileREL = VikingSetting.SettingProfileREL.LoadSettingProfile(no, FileProfilo)
-        If Not IsNothing(profilo) Then nz = profilo
+    Public Sub CaricaProfilo()
+        Dim letto As VikingSetting.SettingProfileREL = VikingSetting.SettingProfileREL.LoadSettingProfile(Log, FileProfilo)
+        If Not IsNothing(letto) Then Profilo = letto
     End Sub
 
     ''' <summary>
     ''' Loads the language table: one line per key with its Italian and English text.
     ''' </summary>
-    Public Sub pf()
-        ao.Tabella.Clear()
+    Public Sub CaricaLingue()
+        Traduzioni.Tabella.Clear()
         For Each riga As String In File.ReadAllLines(FileLingue)
             Dim campi() As String = riga.Split(ControlChars.Tab)
-            If campi.Length = 3 AndAlso Not riga.StartsWith("#") Then ao.Tabella(campi(0)) = {campi(1), campi(2)}
+            If campi.Length = 3 AndAlso Not riga.StartsWith("#") Then Traduzioni.Tabella(campi(0)) = {campi(1), campi(2)}
         Next
     End Sub
 
     ''' <summary>
     ''' Takes the captions of the chosen language from the table.
     ''' </summary>
-    Public Sub ph()
-        ao.Traduzione.Clear()
-        Dim colonna As Integer = If(ao.Lingua = SystemPages.ITA, 0, 1)
-        For Each voce As KeyValuePair(Of String, String()) In ao.Tabella
-            ao.Traduzione(voce.Key) = voce.Value(colonna)
+    Public Sub PrendiTraduzione()
+        Traduzioni.Traduzione.Clear()
+        Dim colonna As Integer = If(Traduzioni.Lingua = SystemPages.ITA, 0, 1)
+        For Each voce As KeyValuePair(Of String, String()) In Traduzioni.Tabella
+            Traduzioni.Traduzione(voce.Key) = voce.Value(colonna)
         Next
     End Sub
 
     ''' <summary>
     ''' The panels are made by the window's InitializeComponent; nothing more to load here.
     ''' </summary>
-    Public Sub pr()
+    Public Sub CaricaPannelli()
     End Sub
 
-    Public Function bvj() As String
+    Public Function NomeProgramma() As String
         Return "Viking"
     End Function
 
     ''' <summary>
     ''' The address that clients use to reach the connector: this machine's first IPv4 address on the network.
     ''' </summary>
-    Public Function bvv() As String
+    Public Function IndirizzoIP() As String
         For Each scheda As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces
             If scheda.OperationalStatus = OperationalStatus.Up AndAlso scheda.NetworkInterfaceType <> NetworkInterfaceType.Loopback Then
                 For Each indirizzo As UnicastIPAddressInformation In scheda.GetIPProperties.UnicastAddresses
@@ -116,12 +116,12 @@ Friend Module an
 End Module
 
 ''' <summary>
-''' Program options: the connector's base port (instance n listens on aec + n - 1).
+''' Program options: the connector's base port (instance n listens on PortaBase + n - 1).
 ''' </summary>
 Friend Class OpzioniProgramma
-    Public aec As Integer = 5000
+    Public PortaBase As Integer = 5000
 
-    Public Function bxd() As String
+    Public Function DataOra() As String
         Return DateVarie.GetStringaDataGiornoOrarioMillesimi(Now)
     End Function
 End Class

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Combo item: shows its text and is found by its number.
 ''' </summary>
-Friend Class ck
+Friend Class VoceCombo
     Public ReadOnly Numero As Integer
     Public ReadOnly Testo As String
 
