@@ -694,7 +694,7 @@ Partial Public NotInheritable Class FinestraPrincipale
         iPortaConnettore = Programma.Opzioni.PortaBase + (Programma.Istanza - 1)
         ' A False result only shows a warning. Construction carries on, so the database setup and
         ' the automatic start below still run without an open connector.
-        If Not Programma.ConnettoreServer.Apri(Programma.Log, iPortaConnettore, au.but.DEBUG_SPAM_MONITOR, Me.Handle, 65285, Programma.RicevitorePacchetti) Then
+        If Not Programma.ConnettoreServer.Apri(Programma.Log, iPortaConnettore, Costanti.Compilazione.DEBUG_SPAM_MONITOR, Me.Handle, 65285, Programma.RicevitorePacchetti) Then
             MessageBox.Show(Traduzioni.Traduci(NomiOggetti.NOME_OGGETTO_system_m_MESSBOX_ERRORE_NEL_CONNETTORE_DAENET) & Programma.ConnettoreServer.UltimoErrore, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
         '
@@ -713,11 +713,11 @@ Partial Public NotInheritable Class FinestraPrincipale
         '
         '----- Home page in top-left
         '
-        If au.but.START_FORM_ON_CORNER Then Me.Location = New Point(10, 10)
+        If Costanti.Compilazione.START_FORM_ON_CORNER Then Me.Location = New Point(10, 10)
         '
         '----- Nascondo il client se richiesto cosi
         '
-        If au.but.FORM_CLIENT_TEST_VISIBILE = False Then m_pnlTest2.Visible = False
+        If Costanti.Compilazione.FORM_CLIENT_TEST_VISIBILE = False Then m_pnlTest2.Visible = False
         Me.Cursor = Cursors.Default
     End Sub
 End Class
