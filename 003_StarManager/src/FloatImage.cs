@@ -865,7 +865,7 @@ namespace StarManager
 				}
 				else
 				{
-					this.data[i]=(float)this.data[i]/(float)F.data[i];
+					this.data[i]=this.data[i]/F.data[i];
 				}
 			}
 		}
@@ -920,15 +920,15 @@ namespace StarManager
 			l=0;
 			int x,c;
 			float[] fd = (float[])F.data.Clone();
-			for (;i<(int)this.Height;i++)
+			for (;i<this.Height;i++)
 			{
 				int per = (i-despl.Y)*stride;
 				j=0;
-				for (;j<(int)this.Width;j++)
+				for (;j<this.Width;j++)
 				{
 					for (int p=0;p<colorPlanes;p++)
 					{
-						if ((j-despl.X>=0) && (j-despl.X<this.Width) && (i-despl.Y>=0 && (i-despl.Y)<(int)this.Height))
+						if ((j-despl.X>=0) && (j-despl.X<this.Width) && (i-despl.Y>=0 && (i-despl.Y)<this.Height))
 							fd[l]+=data[per+(j-despl.X)*colorPlanes+p];
 						l++;
 					}

@@ -863,7 +863,7 @@ namespace StarManager
                     imageData[i] = 0;
                     continue;
                 }
-                imageData[i] = (float)imageData[i] / (float)F.imageData[i];
+                imageData[i] = imageData[i] / F.imageData[i];
             }
         }
 

@@ -1062,7 +1062,7 @@ namespace StarManager
                     m_Data[i] = 0;
                     continue;
                 }
-                m_Data[i] = (float)m_Data[i] / (float)F.Data[i];
+                m_Data[i] = m_Data[i] / F.Data[i];
             }
         }
 
@@ -1135,7 +1135,7 @@ namespace StarManager
             float[] min = new float[m_ColorPlanes];
             int i;
             for(i = 0; i< m_ColorPlanes; ++i)
-                min[i] = (float) Math.Max(m_Min[i], m_Mean[i] - m_StdDev[i] * 2.0f);
+                min[i] = Math.Max(m_Min[i], m_Mean[i] - m_StdDev[i] * 2.0f);
                 
             float[] max = new float[m_ColorPlanes];
             for(i = 0; i< m_ColorPlanes; ++i)
@@ -1171,15 +1171,15 @@ namespace StarManager
             float[] min = new float[m_ColorPlanes];
             int i;
             for(i = 0; i< m_ColorPlanes; ++i)
-                min[i] = (float) Math.Max(m_Min[i], m_Mean[i] - m_StdDev[i] * fmin);
+                min[i] = Math.Max(m_Min[i], m_Mean[i] - m_StdDev[i] * fmin);
                 
             float[] max = new float[m_ColorPlanes];
             for(i = 0; i< m_ColorPlanes; ++i)
-                max[i] = (float) Math.Min(m_Max[i], m_Mean[i] + m_StdDev[i] * fmax);
+                max[i] = Math.Min(m_Max[i], m_Mean[i] + m_StdDev[i] * fmax);
 
             float[] diff = new float[m_ColorPlanes];
             for(i = 0; i< m_ColorPlanes; ++i)
-                diff[i] = (float) max[i] - min[i];
+                diff[i] = max[i] - min[i];
 
             int y, n, p =0;
             for(y =0; y < m_Height; ++y)

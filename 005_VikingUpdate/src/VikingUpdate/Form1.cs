@@ -55,8 +55,8 @@ namespace VikingUpdate
 				 throw new Exception("Bad Call to Update Process!");
 			  }
 
-			  this.VersioneAttuale = (string) My.MyProject.Application.CommandLineArgs[0];
-			  this.ZipFileName = (string) My.MyProject.Application.CommandLineArgs[1];
+			  this.VersioneAttuale = My.MyProject.Application.CommandLineArgs[0];
+			  this.ZipFileName = My.MyProject.Application.CommandLineArgs[1];
 
 			  this.ScrivoEcho("Found New Version : " + this.VersioneAttuale);
 			  this.ScrivoEcho("Starting Download file : " + this.ZipFileName);
