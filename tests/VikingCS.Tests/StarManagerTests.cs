@@ -173,6 +173,17 @@ public class StarManagerTests : IDisposable
         Assert.Equal(0.25f, normalised.Min[0], 4);
         Assert.Equal(3028f / 4000, normalised.Max[0], 4);
         Assert.Equal(mean / 4000, normalised.Mean[0], 4);
+        // An image loaded from an array takes the array's size.
+        float[,] maxim = new float[W, H];
+        maxim[W - 1, H - 1] = 2000;
+        var fromMaxim = new FloatImage();
+        fromMaxim.FromMaximArray(ref maxim, 4000);
+        var rawFromMaxim = new FloatImageRaw();
+        rawFromMaxim.FromMaximArray(ref maxim);
+        Assert.Equal(W * H, fromMaxim.Count());
+        Assert.Equal(0.5f, fromMaxim.Max[0]);
+        Assert.Equal(W * H, rawFromMaxim.Count());
+        Assert.Equal(2000f, rawFromMaxim.Max[0]);
         raw.ToGray();
         Assert.Equal(1000f, raw.Min[0]);
 
