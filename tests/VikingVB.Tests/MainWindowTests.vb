@@ -4,12 +4,13 @@ Imports System.Net.Sockets
 Imports System.Reflection
 Imports VikingSetting
 
+' The VB tests run one at a time: Mono's forms and native libraries crashed when several test classes ran at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The main window made as the program makes it, from the profile file in the program's folder.
 ''' Message boxes it opens are closed and their texts kept in Avvisi.
 ''' </summary>
-' One collection with StelleTests: Mono's forms take one thread at a time.
-<Collection("Forms")>
 Public Class MainWindowTests
     Implements IDisposable
 

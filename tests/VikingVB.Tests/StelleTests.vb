@@ -1,7 +1,6 @@
 Imports StarManager
 Imports VoyagerCommon
 
-<Collection("Forms")>
 Public Class StelleTests
 
     ''' <summary>
