@@ -35,7 +35,7 @@ Partial Public NotInheritable Class FinestraPrincipale
         lbo_ListaComandi.Visible = False
         lbl_LC_NCmdDisp.Visible = False
         cb_LC_NCmdDisponibili.Visible = False
-        cb_LC_NCmdDisponibili.Visible = True
+        cb_LC_NCmdDisponibili.Visible = False
         btn_LC_Aggiungi.Visible = False
         btn_LC_AggiungiFine.Visible = False
         btn_LC_Cancella.Visible = False
