@@ -303,7 +303,7 @@ Partial Public NotInheritable Class FinestraPrincipale
                     ' Items 16 to 22 are scaled only while input 1 reads ALTO. Otherwise the boxes
                     ' for items 16 to 21 get mi.d18. The test uses the raw Valore of input 1, not
                     ' the value divided by 100 that was written to TextBox37 above.
-                    If mgh.HWDevice.INGRESSI_DIGITALI.Item(1).Valore = IngressoDigitale.STATO.ALTO Then
+                    If Not IsNothing(mgh.HWDevice.INGRESSI_DIGITALI.Item(1)) AndAlso mgh.HWDevice.INGRESSI_DIGITALI.Item(1).Valore = IngressoDigitale.STATO.ALTO Then
                         If Not IsNothing(mgh.HWDevice.INGRESSI_DIGITALI.Item(16)) Then
                             TextBox128.Text = (mgh.HWDevice.INGRESSI_DIGITALI(16).Valore / 100).ToString & mi.d1
                         End If
@@ -436,7 +436,7 @@ Partial Public NotInheritable Class FinestraPrincipale
 
                     ' This gate works the same as in EAGLE_4. While input 1 is not ALTO, the boxes
                     ' for items 16 to 21 show mi.d18.
-                    If mgh.HWDevice.INGRESSI_DIGITALI.Item(1).Valore = IngressoDigitale.STATO.ALTO Then
+                    If Not IsNothing(mgh.HWDevice.INGRESSI_DIGITALI.Item(1)) AndAlso mgh.HWDevice.INGRESSI_DIGITALI.Item(1).Valore = IngressoDigitale.STATO.ALTO Then
                         If Not IsNothing(mgh.HWDevice.INGRESSI_DIGITALI.Item(16)) Then
                             TextBox128.Text = (mgh.HWDevice.INGRESSI_DIGITALI(16).Valore / 100).ToString & mi.d1
                         End If
