@@ -350,14 +350,14 @@ Public Class AAGFileReader
             ' when they are ignored. The outer Catch turns this into a False return.
             TextLine = RawBuffer.Substring(0, 22)
 
-            ' A dash at offset 13 or 16 is turned into a space before parsing. Mid is 1-based, so
+            ' A dash at offset 13 or 16 is turned into a colon before parsing. Mid is 1-based, so
             ' position 14 is index 13 and position 17 is index 16.
             If TextLine.Substring(13, 1) = "-" Then
-                Mid(TextLine, 14, 1) = " "
+                Mid(TextLine, 14, 1) = ":"
             End If
 
             If TextLine.Substring(16, 1) = "-" Then
-                Mid(TextLine, 17, 1) = " "
+                Mid(TextLine, 17, 1) = ":"
             End If
 
             ' Date.TryParse uses the current culture, so whether this timestamp is accepted
