@@ -26,8 +26,8 @@ Public Class BaseSequenceVO
         Dim line As New Text.StringBuilder
         line.Append(u.df(-164591496) & UID)
         line.Append(u.df(-164591513) & Name)
-        line.Append(u.df(-164591472) & Name)
-        line.Append(u.df(-164591487) & Name)
+        line.Append(u.df(-164591472) & FileName)
+        line.Append(u.df(-164591487) & ProfileName)
         line.Append(u.df(-164591435) & IsDefault.ToString)
         line.Append(u.df(-164591445) & Status.ToString)
         ' Note.ToString needs Note to be non-Nothing.
