@@ -74,11 +74,13 @@ Public Class CodaMessaggiEX
     Public Overrides Function ToString() As String
         Dim out As New System.Text.StringBuilder
         Dim index As Integer = 1
-        For Each item As MessaggioEX In Me._Queue
-            ' Items are numbered from 1 in queue order.
-            out.AppendLine(u.df(-164591412) & index & u.df(-164591363) & item.ToString & u.df(-164591383))
-            index += 1
-        Next
+        SyncLock Me._SyncLock
+            For Each item As MessaggioEX In Me._Queue
+                ' Items are numbered from 1 in queue order.
+                out.AppendLine(u.df(-164591412) & index & u.df(-164591363) & item.ToString & u.df(-164591383))
+                index += 1
+            Next
+        End SyncLock
         Return out.ToString
     End Function
 
