@@ -704,12 +704,12 @@ Public Class FilePatternHelper
                 valore_Stringa_7 = CType(d("RA"), String)
                 valore_Stringa_7 = valore_Stringa_7.Trim
                 If valore_Stringa_7 <> String.Empty Then
-                    pattern = Replace(pattern, "RA", valore_Stringa_7)
+                    pattern = ReplaceFuoriImageArray(pattern, "RA", valore_Stringa_7)
                 Else
-                    pattern = Replace(pattern, "RA", String.Empty)
+                    pattern = ReplaceFuoriImageArray(pattern, "RA", String.Empty)
                 End If
             Else
-                pattern = Replace(pattern, "RA", String.Empty)
+                pattern = ReplaceFuoriImageArray(pattern, "RA", String.Empty)
             End If
 
             Dim valore_Stringa_8 As String
@@ -749,6 +749,14 @@ Public Class FilePatternHelper
         End Try
         Return outError
 
+    End Function
+
+    Private Shared Function ReplaceFuoriImageArray(testo As String, segnaposto As String, valore As String) As String
+        Dim parti() As String = testo.Split(New String() {"(IMAGEARRAY)"}, StringSplitOptions.None)
+        For k As Integer = 0 To parti.Length - 1
+            parti(k) = parti(k).Replace(segnaposto, valore)
+        Next
+        Return String.Join("(IMAGEARRAY)", parti)
     End Function
 
     ''' <summary>
