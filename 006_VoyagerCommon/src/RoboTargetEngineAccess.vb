@@ -485,16 +485,16 @@ Public Class RoboTargetEngineAccess
 
         Try
             If Not connettishared(conn) Then Throw New Exception(Me.LastError)
-            sb.Append("SELECT v.RAJ2000, v.DECJ2000, v.PA, v.Order, TargetList.*, Sets.Name, BaseSequenceProfile.ProfileName, MasterSequences.Name, * ")
-            sb.Append("FROM TargetList ")
-            sb.Append("LEFT JOIN Sets ON TargetList.RefGuidSet = Sets.Guid ")
-            sb.Append("LEFT JOIN BaseSequenceProfile ON TargetList.RefGuidBaseSequence = BaseSequenceProfile.Guid_BaseSequence ")
+            sb.Append("SELECT TargetList.*, Sets.Name, BaseSequenceProfile.ProfileName, MasterSequences.Name, * ")
+            sb.Append("FROM ((TargetList ")
+            sb.Append("LEFT JOIN Sets ON TargetList.RefGuidSet = Sets.Guid) ")
+            sb.Append("LEFT JOIN BaseSequenceProfile ON TargetList.RefGuidBaseSequence = BaseSequenceProfile.Guid_BaseSequence) ")
             sb.Append("LEFT JOIN MasterSequences ON BaseSequenceProfile.Guid_BaseSequence = MasterSequences.Guid ")
             ' A blank set GUID returns targets of every set.
             If Trim(RefGuidSet) = String.Empty Then
-                sb.Append("ORDER BY v.Order")
+                sb.Append("ORDER BY TargetList.DateCreation")
             Else
-                sb.Append("WHERE TargetList.RefGuidSet = '" & Me.NormalizeSQL(RefGuidSet) & "' ORDER BY v.Order")
+                sb.Append("WHERE TargetList.RefGuidSet = '" & Me.NormalizeSQL(RefGuidSet) & "' ORDER BY TargetList.DateCreation")
             End If
 
             Dim cmd As New OleDb.OleDbCommand(sb.ToString, conn)
