@@ -82,7 +82,9 @@ Public Class SerieMediaMobile
 
     '1.4.3	Get Array dati
     Public Function GetArrayDati() As Double()
-        Return Dati.ToArray
+        SyncLock LOCK
+            Return Dati.ToArray
+        End SyncLock
     End Function
 
     '1.4.4	Get Array fit X
