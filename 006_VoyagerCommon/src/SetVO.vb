@@ -20,7 +20,7 @@ Public Class SetVO
         Dim sb As New StringBuilder
         sb.Append("UID:" + UID)
         sb.Append(",Name:" + Name)
-        sb.Append(",Name:" + Name)
+        sb.Append(",ProfileName:" + ProfileName)
         sb.Append(",IsDefault:" + IsDefault.ToString)
         sb.Append(",Status:" + Status.ToString)
         sb.Append(",Note:" + Note.ToString)
