@@ -9,8 +9,8 @@ Public Class ShortSequenceVO
     Overrides Function ToString() As String
         Dim sb As New StringBuilder
         sb.Append("Name:" + Name)
-        sb.Append(",FileName:" + Name)
-        sb.Append(",Name:" + Name)
+        sb.Append(",FileName:" + FileName)
+        sb.Append(",ProfileName:" + ProfileName)
 
         Return sb.ToString
     End Function
