@@ -14,8 +14,6 @@ Public Class ShotVO
         sb.Append(",Bin:" & Bin)
         sb.Append(",ReadoutMode:" & ReadoutMode)
         sb.Append(",Type:" & Type)
-        sb.Append(",ReadoutMode:" & ReadoutMode)
-        sb.Append(",Type:" & Type)
         sb.Append(",Speed:" & Speed)
         sb.Append(",Gain:" & Gain)
         sb.Append(",Offset:" & Offset)
@@ -45,7 +43,7 @@ Public Class ShotVO
         Else
             If Label.Trim <> String.Empty Then
                 PIF = True
-                sb.Append("/" + Label)
+                sb.Append(Label)
             End If
         End If
         sb.Append(IIf(PIF, "/", "x") & Num)
