@@ -80,7 +80,7 @@ Public Class StarEngineSTF
     End Property
 
     ''' <summary>
-    ''' Intensity-weighted centroid over the rectangle, excluding Right and Bottom. Only pixels
+    ''' Intensity-weighted centroid over the rectangle, including Right and Bottom. Only pixels
     ''' strictly above BackGround contribute, and the caller passes the segmentation threshold.
     ''' Example: values 0, 10 and 30 at x = 4, 5, 6, with threshold 5, give X = (50 + 180) / 40 =
     ''' 5.75. It returns False when no pixel is above the threshold, and the caller then drops the
@@ -93,8 +93,8 @@ Public Class StarEngineSTF
         Dim f2total As Double = 0
         Dim errqvad As Double = 0
 
-        For y0 = StarCandidate.confini.Top To StarCandidate.confini.Bottom - 1
-            For x0 = StarCandidate.confini.Left To StarCandidate.confini.Right - 1
+        For y0 = StarCandidate.confini.Top To StarCandidate.confini.Bottom
+            For x0 = StarCandidate.confini.Left To StarCandidate.confini.Right
 
                 val = _Image.Data(y0 * _Image.Width + x0)
                 If val > BackGround Then
@@ -298,14 +298,14 @@ Public Class StarEngineSTF
                         'oltrepassa il bordo x, modifica la larghezz
                         w = _Image.Width - xstart - 2 - _bordoInterdizioneStelle
                     Else
-                        w = _AreaSize - 1
+                        w = _AreaSize
                     End If
 
                     If (ystart + _AreaSize - 1) > (_Image.Height - 2 - _bordoInterdizioneStelle) Then
                         'oltrepassa il bordo y, modifica l'altezza
                         h = _Image.Height - ystart - 2 - _bordoInterdizioneStelle
                     Else
-                        h = _AreaSize - 1
+                        h = _AreaSize
                     End If
 
                     If (w <> 0 And h <> 0) Then
@@ -526,9 +526,10 @@ Public Class StarEngineSTF
 
         Try
 
-            System.Threading.Tasks.Parallel.ForEach( _
-                Aree, _
-                Sub(a) a.MedianFilter(_Image))
+            ' The central area lies inside the grid areas, which are filtered one at a time.
+            For Each a As Area In Aree.Take(If(Aree.Count > 1, Aree.Count - 1, Aree.Count))
+                a.MedianFilter(_Image)
+            Next
 
             Return True
         Catch ex As Exception
@@ -591,7 +592,7 @@ Public Class StarEngineSTF
                 Dim stellaRectNoBorder As Rectangle = New Rectangle(imax.Punto.X - adequapunto \ 2, imax.Punto.Y - adequapunto \ 2, adequapunto, adequapunto)
                 ' The search box is centred on the peak and clipped to the border band. Boxes with
                 ' a side of 3 pixels or less are dropped below.
-                stellaRectNoBorder.Intersect(New Rectangle(_bordoInterdizioneStelle + 2, _bordoInterdizioneStelle + 2, _Image.Width - 2 - _bordoInterdizioneStelle, _Image.Height - 2 - _bordoInterdizioneStelle))
+                stellaRectNoBorder.Intersect(New Rectangle(_bordoInterdizioneStelle + 2, _bordoInterdizioneStelle + 2, _Image.Width - (2 + _bordoInterdizioneStelle) * 2, _Image.Height - (2 + _bordoInterdizioneStelle) * 2))
 
                 If stellaRectNoBorder.Width <= 3 Or stellaRectNoBorder.Height <= 3 Then
                     Continue For
@@ -1027,44 +1028,53 @@ Public Class StarEngineSTF
         End Function
 
         ''' <summary>
-        ''' Recursive 8-connected flood fill over the thresholded clone. Each accepted pixel is
-        ''' zeroed in the clone before recursing, so it is counted once and the recursion stops at
-        ''' pixels already visited or below threshold. Coordinates are local to the crop, and the
-        ''' clone bounds come from Rettangolo, which is set to the crop size.
+        ''' 8-connected flood fill over the thresholded clone, driven by an explicit stack. Each
+        ''' accepted pixel is zeroed in the clone when taken from the stack, so it is counted once
+        ''' and the fill stops at pixels already visited or below threshold. Coordinates are local
+        ''' to the crop, and the clone bounds come from Rettangolo, which is set to the crop size.
         ''' </summary>
         Private Sub CalcolaClusterRectRicorsivoEstremi(ByRef x As Short, ByRef y As Short)
-            If (Me.Rettangolo.Contains(x, y)) Then
-                Dim currval As Integer = ImageClone.Data(y * ImageClone.Width + x)
+            Dim daVisitare As New Stack(Of Point)
+            daVisitare.Push(New Point(x, y))
 
-                If (currval > 0) Then
-                    ' Flux and peak are read from the engine's pixel copy, not from the
-                    ' thresholded clone. That copy was taken in SetImage, so later in-place median
-                    ' filtering of the image does not change these values.
-                    currval = ImageArray((y + rectCropArea.Y) * YWidth + (x + rectCropArea.X))
-                    ClusterFlux += (currval - SogliaBG)
-                    ClusterBGVFlux += 1
-                    ClusterPeak = IIf(currval > ClusterPeak, currval, ClusterPeak)
+            While daVisitare.Count > 0
+                Dim pt As Point = daVisitare.Pop()
+                Dim px As Integer = pt.X
+                Dim py As Integer = pt.Y
 
-                    ImageClone.Data(y * ImageClone.Width + x) = 0
+                If (Me.Rettangolo.Contains(px, py)) Then
+                    Dim currval As Integer = ImageClone.Data(py * ImageClone.Width + px)
 
-                    ClusterList.Add(New R2M(x + rectCropArea.X, y + rectCropArea.Y, currval - SogliaBG))
+                    If (currval > 0) Then
+                        ' Flux and peak are read from the engine's pixel copy, not from the
+                        ' thresholded clone. That copy was taken in SetImage, so later in-place median
+                        ' filtering of the image does not change these values.
+                        currval = ImageArray((py + rectCropArea.Y) * YWidth + (px + rectCropArea.X))
+                        ClusterFlux += (currval - SogliaBG)
+                        ClusterBGVFlux += 1
+                        ClusterPeak = IIf(currval > ClusterPeak, currval, ClusterPeak)
+
+                        ImageClone.Data(py * ImageClone.Width + px) = 0
+
+                        ClusterList.Add(New R2M(px + rectCropArea.X, py + rectCropArea.Y, currval - SogliaBG))
 
 
-                    If (x < xmin) Then xmin = x
-                    If (x > xmax) Then xmax = x
-                    If (y < ymin) Then ymin = y
-                    If (y > ymax) Then ymax = y
+                        If (px < xmin) Then xmin = px
+                        If (px > xmax) Then xmax = px
+                        If (py < ymin) Then ymin = py
+                        If (py > ymax) Then ymax = py
 
-                    CalcolaClusterRectRicorsivoEstremi(x, y - 1)
-                    CalcolaClusterRectRicorsivoEstremi(x, y + 1)
-                    CalcolaClusterRectRicorsivoEstremi(x - 1, y)
-                    CalcolaClusterRectRicorsivoEstremi(x + 1, y)
-                    CalcolaClusterRectRicorsivoEstremi(x - 1, y - 1)
-                    CalcolaClusterRectRicorsivoEstremi(x + 1, y - 1)
-                    CalcolaClusterRectRicorsivoEstremi(x - 1, y + 1)
-                    CalcolaClusterRectRicorsivoEstremi(x + 1, y + 1)
+                        daVisitare.Push(New Point(px, py - 1))
+                        daVisitare.Push(New Point(px, py + 1))
+                        daVisitare.Push(New Point(px - 1, py))
+                        daVisitare.Push(New Point(px + 1, py))
+                        daVisitare.Push(New Point(px - 1, py - 1))
+                        daVisitare.Push(New Point(px + 1, py - 1))
+                        daVisitare.Push(New Point(px - 1, py + 1))
+                        daVisitare.Push(New Point(px + 1, py + 1))
+                    End If
                 End If
-            End If
+            End While
         End Sub
 
         Public Function NormalizzaRectCluster(ByRef origRect As Rectangle, ByVal xstart As Integer, ystart As Integer) As Rectangle
