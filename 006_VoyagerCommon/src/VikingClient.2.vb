@@ -61,35 +61,37 @@ Partial Public Class VikingClient
     ''' the connection succeeded.
     ''' </summary>
     Public Function SEND_COMMAND_Connessione(_IP As String, _Porta As Integer, _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
-            _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-            _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
-            Return False
-        End If
-        If (Me.mz <> STATO_LOGICO_CLIENT.NONE) Then
-            _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-            _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
-            Return False
-        End If
-        ' The connected flag is cleared before the states change, so a new attempt always starts
-        ' from a disconnected flag.
-        Me.SetConnesso(False)
-        ' Both states are set before the message is queued, so any later call finds the client
-        ' BUSY and is refused.
-        Me.SET_STATO(STATO_LOGICO_CLIENT.CONNECTING)
-        Me.SET_STATO(STATO_OPERATIVO_CLIENT.BUSY)
-        _cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
-        ' Connect carries the plain address, port and timeout. Unlike the other commands, it
-        ' builds no JSON command and has no ID.
-        Dim m_Connect As New CMD_PARAMS_Connessione
-        m_Connect.IP = _IP
-        m_Connect.Porta = _Porta
-        m_Connect.TimeoutSecondi = _timeoutSecondi
-        ' _cr travels with the queued message. Esito is already INOLTRATO here, so it only says
-        ' the request was forwarded.
-        m_Connect.CR = _cr
-        Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_CONNECT, m_Connect)
-        Return True
+        SyncLock my
+            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+                _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
+                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                Return False
+            End If
+            If (Me.mz <> STATO_LOGICO_CLIENT.NONE) Then
+                _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
+                _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
+                Return False
+            End If
+            ' The connected flag is cleared before the states change, so a new attempt always starts
+            ' from a disconnected flag.
+            Me.SetConnesso(False)
+            ' Both states are set before the message is queued, so any later call finds the client
+            ' BUSY and is refused.
+            Me.SET_STATO(STATO_LOGICO_CLIENT.CONNECTING)
+            Me.SET_STATO(STATO_OPERATIVO_CLIENT.BUSY)
+            _cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
+            ' Connect carries the plain address, port and timeout. Unlike the other commands, it
+            ' builds no JSON command and has no ID.
+            Dim m_Connect As New CMD_PARAMS_Connessione
+            m_Connect.IP = _IP
+            m_Connect.Porta = _Porta
+            m_Connect.TimeoutSecondi = _timeoutSecondi
+            ' _cr travels with the queued message. Esito is already INOLTRATO here, so it only says
+            ' the request was forwarded.
+            m_Connect.CR = _cr
+            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_CONNECT, m_Connect)
+            Return True
+        End SyncLock
     End Function
 
     ''' <summary>
