@@ -61,6 +61,7 @@ Public Class VikingIOConfigurationData
             sb.Append(".PHYL:" & Me.PHYLabel)
             sb.Append(".PHYF:" & Me.PHYFactorScale)
             sb.Append(".PHYN:" & Me.PHYNullValue)
+            sb.Append("}")
             Return sb.ToString
         End Function
     End Class
