@@ -90,7 +90,7 @@ Public Class SerieMediaMobile
     '1.4.4	Get Array fit X
     Public Function GetFitXArray() As Double()
         ' Only the length of the data array is used; its values are overwritten with 1..n.
-        Dim app() As Double = Dati.ToArray
+        Dim app() As Double = GetArrayDati()
         For index = 1 To app.Length
             app(index - 1) = index
         Next
