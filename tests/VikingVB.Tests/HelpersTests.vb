@@ -80,6 +80,9 @@ Public Class HelpersTests
         Assert.StartsWith("ERR: ", FilePatternHelper.GetNomeFileFITSicuro("  ", d, nome, False))
         Assert.StartsWith("ERR: ", FilePatternHelper.GetContainer("PROJ\\\X", d, c, False))
         Assert.Null(c)
+        ' A kept image-array folder stays as it is written.
+        Assert.Equal("", FilePatternHelper.GetContainer("PROJ\(IMAGEARRAY)\OBJECT", d, c, True))
+        Assert.Equal({"ISS", "(IMAGEARRAY)"}, c.Cartelle)
 
         Assert.StartsWith("PROJ\", FilePatternHelper.GetDefaultPatternStringCMOS)
         Assert.StartsWith("PROJ\custom_path1\OBJECT\", FilePatternHelper.GetDefaultPatternStringCCDAdvanced)
@@ -137,6 +140,10 @@ Public Class HelpersTests
         Assert.Equal(AAGFileReader.ROOF_CLOSE_REQUEST_CONDITION_ENUM.REQUESTED, d.RoofCloseCondition)
         Assert.Equal("CLEAR|WINDY|DRY|VERY_LIGHT", aag.GetWeatherString)
         Assert.Equal(RigaMeteo, aag.GetLastLineRaw)
+        ' A time written with dashes is read as well.
+        IO.File.WriteAllText(p, RigaMeteo.Replace("21:30:05", "21-30-05"))
+        Assert.True(aag.ReadData(1, False), aag.GetLastError)
+        Assert.Equal(New Date(2024, 3, 9, 21, 30, 5), aag.LastData.data)
 
         IO.File.WriteAllText(p, RigaMeteo("9"c))
         Assert.False(aag.ReadData(1, False))

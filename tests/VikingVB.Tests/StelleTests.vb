@@ -4,10 +4,10 @@ Imports VoyagerCommon
 Public Class StelleTests
 
     ''' <summary>
-    ''' A 400 x 300 image with a flat sky of 1000 ADU (with a little noise) and three round stars.
+    ''' An image 300 high (400 wide unless told) with a flat sky of 1000 ADU (with a little noise) and round stars.
     ''' </summary>
-    Private Shared Function Cielo(stelle As PointF()) As RawImageSTF
-        Dim img As New RawImageSTF(400, 300)
+    Private Shared Function Cielo(stelle As PointF(), Optional larghezza As Integer = 400) As RawImageSTF
+        Dim img As New RawImageSTF(larghezza, 300)
         Dim rnd As New Random(7)
         For y As Integer = 0 To img.Height - 1
             For x As Integer = 0 To img.Width - 1
@@ -45,6 +45,26 @@ Public Class StelleTests
         Assert.True(motore.Stelle(0).DistanzaCentroLastra <= motore.Stelle(1).DistanzaCentroLastra)
         motore.CalcolaHFDMedioStelle()
         Assert.InRange(motore.HFDMedio, 2.0, 8.0)
+    End Sub
+
+    <Fact>
+    Public Sub StarsOnTheEdgesOfTheAreasAreFoundAndCentred()
+        ' Wider than the central 512 px area: the areas start every 96 px from x = 9 and y = 9, so
+        ' x = 104 and y = 104 are the last column and row of the first areas.
+        Dim posizioni As PointF() = {New PointF(104, 150), New PointF(150, 104), New PointF(600, 150)}
+        Dim motore As New StarEngineSTF
+        Assert.True(motore.SetImage(Cielo(posizioni, 1200)))
+        Assert.True(motore.SetBitPerPixel(16))
+        Assert.True(motore.GetHistogram AndAlso motore.SplitImageAreaInSquare AndAlso motore.CalculateLocalMeanArea AndAlso motore.MedianFilterArea AndAlso motore.FindLocalMaximumArea)
+        Assert.True(motore.GetCandidateStarsFromMaximumStored, motore.GetLastError)
+        motore.MinimizzaRettangoli()
+        Assert.True(motore.GetStarsFromCandidate(StarEngineSTF.ORDER_BY_TYPE.DISTANCE), motore.GetLastError)
+
+        Assert.Equal(3, motore.Stelle.Count)
+        ' The centroid takes the star's last column and row too, so a round star is centred on its peak.
+        For Each p As PointF In posizioni
+            Assert.Contains(motore.Stelle, Function(s) Math.Abs(s.centroide.X - p.X) < 0.02 AndAlso Math.Abs(s.centroide.Y - p.Y) < 0.02)
+        Next
     End Sub
 
     <Fact>
