@@ -1018,7 +1018,7 @@ Public Class StarEngineSTF
             rectCropArea = rectcrop
             YWidth = origIMGWidth
 
-            CalcolaClusterRectRicorsivoEstremi(c.X, c.Y)
+            CalcolaClusterRectEstremi(c.X, c.Y)
 
             If (ClusterList.Count > 0) Then
                 Return New Rectangle(xmin, ymin, xmax - xmin, ymax - ymin)
@@ -1033,7 +1033,7 @@ Public Class StarEngineSTF
         ''' and the fill stops at pixels already visited or below threshold. Coordinates are local
         ''' to the crop, and the clone bounds come from Rettangolo, which is set to the crop size.
         ''' </summary>
-        Private Sub CalcolaClusterRectRicorsivoEstremi(ByRef x As Short, ByRef y As Short)
+        Private Sub CalcolaClusterRectEstremi(ByRef x As Short, ByRef y As Short)
             Dim daVisitare As New Stack(Of Point)
             daVisitare.Push(New Point(x, y))
 
