@@ -19,25 +19,25 @@ Partial Public Class VikingClient
 #Region "COMANDI"
 
     ''' <summary>
-    ''' Lock for reading the last error text in nb. It is separate from my, which guards the command
+    ''' Lock for reading the last error text in UltimoErrore. It is separate from LockStato, which guards the command
     ''' states.
     ''' </summary>
-    Private mx As Object
+    Private LockErrore As Object
     Public Function GetLastError() As String
-        SyncLock mx
-            Return nb
+        SyncLock LockErrore
+            Return UltimoErrore
         End SyncLock
     End Function
 
-    Private my As Object
+    Private LockStato As Object
     ''' <summary>
-    ''' True only when the operational state na is NONE. The logical state mz is not checked, so
-    ''' True does not guarantee a command will be accepted: connecting also needs mz to be NONE, and
+    ''' True only when the operational state StatoOperativo is NONE. The logical state StatoLogico is not checked, so
+    ''' True does not guarantee a command will be accepted: connecting also needs StatoLogico to be NONE, and
     ''' every other command needs it to be IDLE.
     ''' </summary>
     Public Function CanAcceptCommand() As Boolean
-        SyncLock my
-            Return (Not (Me.na <> STATO_OPERATIVO_CLIENT.NONE))
+        SyncLock LockStato
+            Return (Not (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE))
         End SyncLock
     End Function
 
@@ -45,29 +45,29 @@ Partial Public Class VikingClient
     ''' Logical state, naming the command in progress. Connecting is accepted only from NONE, every
     ''' other command only from IDLE.
     ''' </summary>
-    Private mz As STATO_LOGICO_CLIENT
+    Private StatoLogico As STATO_LOGICO_CLIENT
 
     ''' <summary>
     ''' Operational state. NONE means free, and each accepted command sets it to BUSY before
     ''' queuing.
     ''' </summary>
-    Private na As STATO_OPERATIVO_CLIENT
-    Private nb As String
-    Private nl As VoyagerCommon.CodaMessaggiEX
+    Private StatoOperativo As STATO_OPERATIVO_CLIENT
+    Private UltimoErrore As String
+    Private CodaComandi As VoyagerCommon.CodaMessaggiEX
 
     ''' <summary>
     ''' Queues a connection request. It is refused with Esito NON_INOLTRATO and a reason in Motivo
-    ''' when na is not NONE or mz is not NONE. A True result means the request was queued, not that
+    ''' when StatoOperativo is not NONE or StatoLogico is not NONE. A True result means the request was queued, not that
     ''' the connection succeeded.
     ''' </summary>
     Public Function SEND_COMMAND_Connessione(_IP As String, _Porta As Integer, _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.NONE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -89,26 +89,26 @@ Partial Public Class VikingClient
             ' _cr travels with the queued message. Esito is already INOLTRATO here, so it only says
             ' the request was forwarded.
             m_Connect.CR = _cr
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_CONNECT, m_Connect)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_CONNECT, m_Connect)
             Return True
         End SyncLock
     End Function
 
     ''' <summary>
-    ''' Queues a disconnect. It is accepted only when na is NONE and mz is IDLE. A refusal leaves
+    ''' Queues a disconnect. It is accepted only when StatoOperativo is NONE and StatoLogico is IDLE. A refusal leaves
     ''' both states unchanged and returns False. The check and the state change run together under
-    ''' my, so two callers of the locked commands cannot both pass the checks.
+    ''' LockStato, so two callers of the locked commands cannot both pass the checks.
     ''' </summary>
     Public Function SEND_COMMAND_Disconnessione(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            ' Refused unless mz is IDLE. The Motivo text speaks of queue length, but the test is
-            ' on mz.
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            ' Refused unless StatoLogico is IDLE. The Motivo text speaks of queue length, but the test is
+            ' on StatoLogico.
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -125,22 +125,22 @@ Partial Public Class VikingClient
             m_Disconnect.TimeoutSecondi = _timeoutSecondi
             m_Disconnect.CR = _cr
             m_Disconnect.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_DISCONNECT, m_Disconnect)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_DISCONNECT, m_Disconnect)
             Return True
         End SyncLock
     End Function
     ''' <summary>
     ''' Queues a read of the output states. It has the same guards and state sequence as
-    ''' SEND_COMMAND_Disconnessione, with mz set to GETSTATOUSCITE.
+    ''' SEND_COMMAND_Disconnessione, with StatoLogico set to GETSTATOUSCITE.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatoUscite(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -155,22 +155,22 @@ Partial Public Class VikingClient
             m_GetStatoUscite.TimeoutSecondi = _timeoutSecondi
             m_GetStatoUscite.CR = _cr
             m_GetStatoUscite.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOUSCITE, m_GetStatoUscite)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOUSCITE, m_GetStatoUscite)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues a read of the digital inputs. The guards are the same, with mz set to
+    ''' Queues a read of the digital inputs. The guards are the same, with StatoLogico set to
     ''' GETSTATOINDIGITALI.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatoInDigitali(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -185,22 +185,22 @@ Partial Public Class VikingClient
             m_GetStatoInDigitali.TimeoutSecondi = _timeoutSecondi
             m_GetStatoInDigitali.CR = _cr
             m_GetStatoInDigitali.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOINDIGITALI, m_GetStatoInDigitali)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOINDIGITALI, m_GetStatoInDigitali)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues a read of the analog inputs. The guards are the same, with mz set to
+    ''' Queues a read of the analog inputs. The guards are the same, with StatoLogico set to
     ''' GETSTATOINANALOGICI.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatoInAnalogici(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -215,21 +215,21 @@ Partial Public Class VikingClient
             m_GetStatoInAnalogici.TimeoutSecondi = _timeoutSecondi
             m_GetStatoInAnalogici.CR = _cr
             m_GetStatoInAnalogici.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOINANALOGICI, m_GetStatoInAnalogici)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOINANALOGICI, m_GetStatoInAnalogici)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues a read of the PWM state. The guards are the same, with mz set to GETSTATOPWM.
+    ''' Queues a read of the PWM state. The guards are the same, with StatoLogico set to GETSTATOPWM.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatoPWM(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -244,21 +244,21 @@ Partial Public Class VikingClient
             m_GetStatoPWM.TimeoutSecondi = _timeoutSecondi
             m_GetStatoPWM.CR = _cr
             m_GetStatoPWM.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOPWM, m_GetStatoPWM)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOPWM, m_GetStatoPWM)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues a read of the link state. The guards are the same, with mz set to GETSTATOLINK.
+    ''' Queues a read of the link state. The guards are the same, with StatoLogico set to GETSTATOLINK.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatoLink(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -273,21 +273,21 @@ Partial Public Class VikingClient
             m_GetStatoLink.TimeoutSecondi = _timeoutSecondi
             m_GetStatoLink.CR = _cr
             m_GetStatoLink.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOLINK, m_GetStatoLink)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATOLINK, m_GetStatoLink)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues a single request for all states. The guards are the same, with mz set to GETSTATIALL.
+    ''' Queues a single request for all states. The guards are the same, with StatoLogico set to GETSTATIALL.
     ''' </summary>
     Public Function SEND_COMMAND_GetStatiAll(_timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -302,7 +302,7 @@ Partial Public Class VikingClient
             m_GetStatiAll.TimeoutSecondi = _timeoutSecondi
             m_GetStatiAll.CR = _cr
             m_GetStatiAll.CMD = Cmd
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATIALL, m_GetStatiAll)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_GET_STATIALL, m_GetStatiAll)
             Return True
         End SyncLock
     End Function
@@ -311,13 +311,13 @@ Partial Public Class VikingClient
     ''' passed to Cmd and also stored in the parameters.
     ''' </summary>
     Public Function SEND_COMMAND_SetOut(NumeroUscita As Integer, stato As UscitaRele.STATO, _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -336,22 +336,22 @@ Partial Public Class VikingClient
             ' The JSON text is read from Cmd, which received NumeroUscita and stato when it was
             ' built.
             m_SetOut.JSON_String = Cmd.GetJSONCommand
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_SET_OUT, m_SetOut)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_SET_OUT, m_SetOut)
             Return True
         End SyncLock
     End Function
     ''' <summary>
-    ''' Queues switching every relay output to the same stato. The guards are the same, with mz set
+    ''' Queues switching every relay output to the same stato. The guards are the same, with StatoLogico set
     ''' to SETALLOUT.
     ''' </summary>
     Public Function SEND_COMMAND_SetAllOut(stato As UscitaRele.STATO, _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock my
-            If (Me.na <> STATO_OPERATIVO_CLIENT.NONE) Then
+        SyncLock LockStato
+            If (Me.StatoOperativo <> STATO_OPERATIVO_CLIENT.NONE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
-                _cr.Motivo = "CLIENT " + Me.na.ToString + " - Occupato"
+                _cr.Motivo = "CLIENT " + Me.StatoOperativo.ToString + " - Occupato"
                 Return False
             End If
-            If (Me.mz <> STATO_LOGICO_CLIENT.IDLE) Then
+            If (Me.StatoLogico <> STATO_LOGICO_CLIENT.IDLE) Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = "CLIENT - Impossibile inviare un comando con QUEUE_LUNGHEZZA<>0"
                 Return False
@@ -367,7 +367,7 @@ Partial Public Class VikingClient
             m_SetAllOut.CR = _cr
             m_SetAllOut.CMD = Cmd
             m_SetAllOut.JSON_String = Cmd.GetJSONCommand
-            Me.nl.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_SET_ALLOUT, m_SetAllOut)
+            Me.CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.CMD_SET_ALLOUT, m_SetAllOut)
             Return True
         End SyncLock
     End Function
