@@ -10,18 +10,18 @@ Partial Public Class VoyagerClient
     ''' for one command all run under it as a single step, so two callers cannot interleave. It must
     ''' be assigned before any call, because SyncLock on Nothing throws.
     ''' </summary>
-    Private si As Object
+    Private LockComandi As Object
     ''' <summary>
     ''' Only the Idle value lets a command through. Any other state makes every method here return
-    ''' False without touching ta or sr.
+    ''' False without touching PoolComandi or CodaComandi.
     ''' </summary>
-    Private sj As STATO_LOGICO_CLIENT
+    Private StatoLogico As STATO_LOGICO_CLIENT
 
     '########### GESTIONE COMANDI IN CODA
-    Private sr As CodaMessaggiEX
+    Private CodaComandi As CodaMessaggiEX
 
     '##################### POOL COMANDI
-    Private ta As CommandPool
+    Private PoolComandi As CommandPool
 
 #Region "Queue Command"
 
@@ -29,12 +29,12 @@ Partial Public Class VoyagerClient
     ''' inizia l'autenticazione mediante array
     ''' </summary>
     Public Function SEND_COMMAND_AutenticateArrayElement(ByVal _MAC As String, _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        ' The whole body runs under si, including building the JSON text, so a slow GetJSONCommand
+        ' The whole body runs under LockComandi, including building the JSON text, so a slow GetJSONCommand
         ' holds up every other SEND_COMMAND_ caller.
-        SyncLock si
+        SyncLock LockComandi
             ' On rejection nothing is added to the pool or the queue. _cr gets Non_inoltrato with
             ' the busy reason, and the caller gets False.
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -59,16 +59,16 @@ Partial Public Class VoyagerClient
             ' arg.CR keeps the caller's result holder together with the command and its
             ' parameters.
             arg.CR = _cr
-            ' The command goes into pool ta first and queue sr second. Whatever takes it from sr
-            ' can then find it in ta under cmd.ID. Swapping the two could expose a queued command
-            ' whose ID is not yet in the pool to a consumer that does not take si.
+            ' The command goes into pool PoolComandi first and queue CodaComandi second. Whatever takes it from CodaComandi
+            ' can then find it in PoolComandi under cmd.ID. Swapping the two could expose a queued command
+            ' whose ID is not yet in the pool to a consumer that does not take LockComandi.
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.dv, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.dv, arg)
 
             ' True means the command was registered and queued, not that the server received or
             ' answered it.
@@ -80,8 +80,8 @@ Partial Public Class VoyagerClient
     ''' invia il comando di impostazione della modalità di emergenza
     ''' </summary>
     Public Function SEND_COMMAND_RemoteSetEmergencyDistMode(ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+        SyncLock LockComandi
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -100,10 +100,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.ec, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.ec, arg)
 
             Return True
         End SyncLock
@@ -113,8 +113,8 @@ Partial Public Class VoyagerClient
     ''' invia i dati base per l'autenticazione utente
     ''' </summary>
     Public Function SEND_COMMAND_AutenticateUserBase(ByVal _BaseData As String, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+        SyncLock LockComandi
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -134,10 +134,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.au, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.au, arg)
 
             Return True
         End SyncLock
@@ -152,11 +152,11 @@ Partial Public Class VoyagerClient
     Public Function SEND_COMMAND_RemoteCameraShot(ByRef cmd As RemoteCameraShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
         ' cmd is passed ByRef but this method never assigns it. The caller's variable keeps
         ' pointing to what it passed in.
-        SyncLock si
+        SyncLock LockComandi
 
             ' The busy check is identical in every method below. A change to the rule must be
             ' repeated in each of them.
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -179,10 +179,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LS, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LS, arg)
 
             Return True
         End SyncLock
@@ -193,9 +193,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteActionAbort(ByRef cmd As RemoteActionAbort, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -211,10 +211,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LX, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LX, arg)
 
             Return True
         End SyncLock
@@ -228,9 +228,9 @@ Partial Public Class VoyagerClient
     Public Function SEND_COMMAND_RemoteSetupConnect(ByRef cmd As RemoteSetupConnect, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
         ' Connect and disconnect pass the same Idle gate as every other command, so neither can be
         ' queued while the client is in another state.
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -246,10 +246,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SC, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SC, arg)
 
             Return True
         End SyncLock
@@ -261,9 +261,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteSetupDisconnect(ByRef cmd As RemoteSetupDisconnect, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -279,10 +279,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SD, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SD, arg)
 
             Return True
         End SyncLock
@@ -296,9 +296,9 @@ Partial Public Class VoyagerClient
     Public Function SEND_COMMAND_RemoteRotatorMoveTo(ByRef cmd As RemoteRotatorMoveTo, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
         ' Rotator move and sync use separate message kinds, RI and RS, though their parameter
         ' handling is identical.
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -314,10 +314,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.RI, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.RI, arg)
 
             Return True
         End SyncLock
@@ -329,9 +329,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteRotatorSync(ByRef cmd As RemoteRotatorSync, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -347,10 +347,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.RS, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.RS, arg)
 
             Return True
         End SyncLock
@@ -363,9 +363,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteFocuserMoveTo(ByRef cmd As RemoteFocuserMoveTo, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -381,10 +381,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FO, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FO, arg)
 
             Return True
         End SyncLock
@@ -398,9 +398,9 @@ Partial Public Class VoyagerClient
     Public Function SEND_COMMAND_RemoteCooling(ByRef cmd As RemoteCooling, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
         ' The cooling command uses message kind il. Because of the order above, the pool entry for
         ' its ID already exists by the time it is queued.
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -416,10 +416,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.il, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.il, arg)
 
             Return True
         End SyncLock
@@ -430,9 +430,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteFocus(ByRef cmd As RemoteFocus, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -448,10 +448,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LZ, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.LZ, arg)
 
             Return True
         End SyncLock
@@ -462,9 +462,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteFlat(ByRef cmd As RemoteFlat, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -480,10 +480,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FL, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FL, arg)
 
             Return True
         End SyncLock
@@ -497,9 +497,9 @@ Partial Public Class VoyagerClient
     Public Function SEND_COMMAND_RemoteGetFilterConfiguration(ByRef cmd As RemoteGetFilterConfiguration, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
         ' The three configuration queries below differ only in their parameter type and in the
         ' message kinds FC, FW and FR. A query is also rejected when the client is not Idle.
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -515,10 +515,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FC, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FC, arg)
 
             Return True
         End SyncLock
@@ -530,9 +530,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteGetSpeedConfiguration(ByRef cmd As RemoteGetSpeedConfiguration, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -548,10 +548,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FW, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FW, arg)
 
             Return True
         End SyncLock
@@ -563,9 +563,9 @@ Partial Public Class VoyagerClient
     ''' <param name="cmd">comando da inviare</param>
     ''' <param name="_timeoutSecondi">tempo di attesa prima del timeout del comando</param>
     Public Function SEND_COMMAND_RemoteGetReadoutConfiguration(ByRef cmd As RemoteGetReadoutConfiguration, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock si
+        SyncLock LockComandi
 
-            If sj <> STATO_LOGICO_CLIENT.Idle Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.Idle Then
                 _cr.Esito = CommandResult.ESITO_ENUM.Non_inoltrato
                 _cr.Motivo = VN_COMMAND_ERRORCLIENTBUSY
                 Return False
@@ -581,10 +581,10 @@ Partial Public Class VoyagerClient
             arg.CMD = cmd
 
             'inserisce nel pool il comando
-            ta.InsertCommand(cmd.ID, arg)
+            PoolComandi.InsertCommand(cmd.ID, arg)
 
             'inserisce nella coda il comando 
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FR, arg)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.FR, arg)
 
             Return True
         End SyncLock

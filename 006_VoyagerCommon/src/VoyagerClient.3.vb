@@ -2,18 +2,18 @@ Partial Public Class VoyagerClient
 
 
     ''' <summary>
-    ''' Queues the command only when sj is IDLE. True means it was registered and queued, not that
+    ''' Queues the command only when StatoLogico is IDLE. True means it was registered and queued, not that
     ''' the server ran it: no reply is awaited here, and the outcome is read later through the
     ''' CommandResult. _cr must not be Nothing, since both paths write to it first. cmd must not be
     ''' Nothing once the IDLE check passes.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteFilterChangeTo(ByRef cmd As VoyagerEM.RemoteFilterChangeTo, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        ' The state check, the insert into ta and the enqueue on sr share one lock. Two callers
-        ' holding si therefore cannot both pass the IDLE check and interleave their inserts.
-        SyncLock (Me.si)
+        ' The state check, the insert into PoolComandi and the enqueue on CodaComandi share one lock. Two callers
+        ' holding LockComandi therefore cannot both pass the IDLE check and interleave their inserts.
+        SyncLock (Me.LockComandi)
             ' On refusal nothing is inserted or queued, so the caller can retry later with the
             ' same cmd and ID.
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -30,11 +30,11 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            ' Insertion comes before the enqueue, so the ID is already registered in ta when the
-            ' message becomes available on sr. Reversing the two would open a window where the
+            ' Insertion comes before the enqueue, so the ID is already registered in PoolComandi when the
+            ' message becomes available on CodaComandi. Reversing the two would open a window where the
             ' message exists without its entry.
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFilterChangeTo, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFilterChangeTo, cmd_params)
         End SyncLock
         ' Returned after the lock is released. Reaching here means both the insert and the enqueue
         ' completed.
@@ -45,8 +45,8 @@ Partial Public Class VoyagerClient
     ''' action all use RemoteFilterGetActual. Search by the latter when tracing it.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteGetActualFilter(ByRef cmd As VoyagerEM.RemoteFilterGetActual, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -58,18 +58,18 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFilterGetActual, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFilterGetActual, cmd_params)
         End SyncLock
         Return (True)
     End Function
     ''' <summary>
-    ''' Same rule as the filter change: refused unless sj is IDLE, otherwise registered in ta under
-    ''' cmd.ID and queued on sr.
+    ''' Same rule as the filter change: refused unless StatoLogico is IDLE, otherwise registered in PoolComandi under
+    ''' cmd.ID and queued on CodaComandi.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteFocuserOffset(ByRef cmd As VoyagerEM.RemoteFocuserOffset, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -81,8 +81,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFocuserOffset, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFocuserOffset, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -90,8 +90,8 @@ Partial Public Class VoyagerClient
     ''' Same pattern. Only the command type, the params class and the message action differ.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteCreateDir(ByRef cmd As VoyagerEM.RemoteCreateDir, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -103,18 +103,18 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteCreateDir, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteCreateDir, cmd_params)
         End SyncLock
         Return (True)
     End Function
     ''' <summary>
-    ''' Same pattern. A refusal leaves ta and sr untouched and returns False with NON_INOLTRATO in
+    ''' Same pattern. A refusal leaves PoolComandi and CodaComandi untouched and returns False with NON_INOLTRATO in
     ''' _cr.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteGetCCDTemperature(ByRef cmd As VoyagerEM.RemoteGetCCDTemperature, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -126,8 +126,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteGetCCDTemperature, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteGetCCDTemperature, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -136,8 +136,8 @@ Partial Public Class VoyagerClient
     ''' program may run.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteRunExternal(ByRef cmd As VoyagerEM.RemoteRunExternal, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -149,8 +149,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRunExternal, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRunExternal, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -158,8 +158,8 @@ Partial Public Class VoyagerClient
     ''' Same pattern. The script travels only in the JSON taken from cmd when this method runs.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteDragScriptSelfContained(ByRef cmd As VoyagerEM.RemoteDragScriptSelfContained, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -171,8 +171,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteDragScriptSelfContained, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteDragScriptSelfContained, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -180,8 +180,8 @@ Partial Public Class VoyagerClient
     ''' Same pattern as the other SEND_COMMAND methods.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteFlatDeviceCMD(ByRef cmd As VoyagerEM.RemoteFlatDeviceCMD, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -193,8 +193,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFlatDeviceCMD, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteFlatDeviceCMD, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -202,8 +202,8 @@ Partial Public Class VoyagerClient
     ''' Same pattern. True means the request was queued, not that any profiles were returned.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteGetVoyagerProfiles(ByRef cmd As VoyagerEM.RemoteGetVoyagerProfiles, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -215,18 +215,18 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteGetVoyagerProfiles, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteGetVoyagerProfiles, cmd_params)
         End SyncLock
         Return (True)
     End Function
     ''' <summary>
     ''' The RoboTarget methods below all follow the same pattern. Each one's message action must
-    ''' match its params class, or the consumer of sr will receive the wrong action for the data.
+    ''' match its params class, or the consumer of CodaComandi will receive the wrong action for the data.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteRoboTargetGetSet(ByRef cmd As VoyagerEM.RemoteRoboTargetGetSet, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -238,14 +238,14 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetSet, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetSet, cmd_params)
         End SyncLock
         Return (True)
     End Function
     Public Function SEND_COMMAND_RemoteRoboTargetGetBaseSequence(ByRef cmd As VoyagerEM.RemoteRoboTargetGetBaseSequence, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -257,14 +257,14 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetBaseSequence, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetBaseSequence, cmd_params)
         End SyncLock
         Return (True)
     End Function
     Public Function SEND_COMMAND_RemoteRoboTargetGetTarget(ByRef cmd As VoyagerEM.RemoteRoboTargetGetTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -276,14 +276,14 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetTarget, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetTarget, cmd_params)
         End SyncLock
         Return (True)
     End Function
     Public Function SEND_COMMAND_RemoteRoboTargetGetShot(ByRef cmd As VoyagerEM.RemoteRoboTargetGetShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -295,8 +295,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetShot, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetShot, cmd_params)
         End SyncLock
         Return (True)
     End Function
@@ -304,8 +304,8 @@ Partial Public Class VoyagerClient
     ''' Same pattern. The update is only queued here, and its result arrives later through _cr.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteRoboTargetUpdateBaseSequence(ByRef cmd As VoyagerEM.RemoteRoboTargetUpdateBaseSequence, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -317,17 +317,17 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateBaseSequence, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateBaseSequence, cmd_params)
         End SyncLock
         Return (True)
     End Function
     ''' <summary>
-    ''' Same pattern, refused unless sj is IDLE.
+    ''' Same pattern, refused unless StatoLogico is IDLE.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteRoboTargetGetSequenceListByProfile(ByRef cmd As VoyagerEM.RemoteRoboTargetGetSequenceListByProfile, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -339,18 +339,18 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetSequenceListByProfile, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetSequenceListByProfile, cmd_params)
         End SyncLock
         Return (True)
     End Function
     ''' <summary>
-    ''' Same pattern. Sending two commands with the same ID would insert the same key into ta twice;
-    ''' how ta handles that is decided there, not here.
+    ''' Same pattern. Sending two commands with the same ID would insert the same key into PoolComandi twice;
+    ''' how PoolComandi handles that is decided there, not here.
     ''' </summary>
     Public Function SEND_COMMAND_RemoteRoboTargetAddBaseSequence(ByRef cmd As VoyagerEM.RemoteRoboTargetAddBaseSequence, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-        SyncLock (Me.si)
-            If sj <> STATO_LOGICO_CLIENT.IDLE Then
+        SyncLock (Me.LockComandi)
+            If StatoLogico <> STATO_LOGICO_CLIENT.IDLE Then
                 _cr.Esito = CommandResult.ESITO_ENUM.NON_INOLTRATO
                 _cr.Motivo = u.df(-164564963)
                 Return False
@@ -362,8 +362,8 @@ Partial Public Class VoyagerClient
             cmd_params.TimeoutSecondi = _timeoutSecondi
             cmd_params.CR = _cr
             cmd_params.CMD = cmd
-            Me.ta.InsertCommand(cmd.ID, cmd_params)
-            sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddBaseSequence, cmd_params)
+            Me.PoolComandi.InsertCommand(cmd.ID, cmd_params)
+            CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddBaseSequence, cmd_params)
         End SyncLock
         Return (True)
     End Function

@@ -13,12 +13,12 @@ Partial Public Class VoyagerClient
 	''' and the queue action.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetRemoveBaseSequence(ByRef cmd As VoyagerEM.RemoteRoboTargetRemoveBaseSequence, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		' The state check, the insert into ta and the enqueue all happen inside one lock, so no
+		' The state check, the insert into PoolComandi and the enqueue all happen inside one lock, so no
 		' other SEND_COMMAND call in this class can run between them.
-		SyncLock si
-			' Any other state refuses the command without touching ta or sr, so a refused command
+		SyncLock LockComandi
+			' Any other state refuses the command without touching PoolComandi or CodaComandi, so a refused command
 			' leaves nothing registered or queued.
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -39,10 +39,10 @@ Partial Public Class VoyagerClient
 				' before it is enqueued, the queued item is already in the pool under its ID.
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveBaseSequence, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveBaseSequence, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -61,8 +61,8 @@ Partial Public Class VoyagerClient
 	''' refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetUpdateSet(ByRef cmd As VoyagerEM.RemoteRoboTargetUpdateSet, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -74,10 +74,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateSet, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateSet, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -92,8 +92,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetAddSet; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetAddSet(ByRef cmd As VoyagerEM.RemoteRoboTargetAddSet, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -105,10 +105,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddSet, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddSet, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -123,8 +123,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetRemoveSet; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetRemoveSet(ByRef cmd As VoyagerEM.RemoteRoboTargetRemoveSet, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -136,10 +136,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveSet, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveSet, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -154,8 +154,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetUpdateTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetUpdateTarget(ByRef cmd As VoyagerEM.RemoteRoboTargetUpdateTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -167,10 +167,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -185,8 +185,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetAddTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetAddTarget(ByRef cmd As VoyagerEM.RemoteRoboTargetAddTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -198,10 +198,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -216,8 +216,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteSearchTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteSearchTarget(ByRef cmd As VoyagerEM.RemoteSearchTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -229,10 +229,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteSearchTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteSearchTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -247,8 +247,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetRemoveTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetRemoveTarget(ByRef cmd As VoyagerEM.RemoteRoboTargetRemoveTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -260,10 +260,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -279,8 +279,8 @@ Partial Public Class VoyagerClient
 	''' IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetGetConfigDataShot(ByRef cmd As VoyagerEM.RemoteRoboTargetGetConfigDataShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -292,10 +292,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetConfigDataShot, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetGetConfigDataShot, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -310,8 +310,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetUpdateShot; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetUpdateShot(ByRef cmd As VoyagerEM.RemoteRoboTargetUpdateShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -323,10 +323,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateShot, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetUpdateShot, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -341,8 +341,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetAddShot; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetAddShot(ByRef cmd As VoyagerEM.RemoteRoboTargetAddShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -354,10 +354,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddShot, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetAddShot, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -372,8 +372,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetMoveShot; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetMoveShot(ByRef cmd As VoyagerEM.RemoteRoboTargetMoveShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -385,10 +385,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetMoveShot, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetMoveShot, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -403,8 +403,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboTargetRemoveShot; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboTargetRemoveShot(ByRef cmd As VoyagerEM.RemoteRoboTargetRemoveShot, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -416,10 +416,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveShot, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboTargetRemoveShot, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -434,8 +434,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboClipGetTargetList; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboClipGetTargetList(ByRef cmd As VoyagerEM.RemoteRoboClipGetTargetList, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -447,10 +447,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipGetTargetList, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipGetTargetList, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -465,8 +465,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboClipUpdateTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboClipUpdateTarget(ByRef cmd As VoyagerEM.RemoteRoboClipUpdateTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -478,10 +478,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipUpdateTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipUpdateTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
@@ -496,8 +496,8 @@ Partial Public Class VoyagerClient
 	''' Same register-then-queue pattern, for RemoteRoboClipRemoveTarget; refused unless IDLE.
 	''' </summary>
 	Public Function SEND_COMMAND_RemoteRoboClipRemoveTarget(ByRef cmd As VoyagerEM.RemoteRoboClipRemoveTarget, ByVal _timeoutSecondi As Integer, ByRef _cr As CommandResult) As Boolean
-		SyncLock si
-			If sj = STATO_LOGICO_CLIENT.IDLE Then
+		SyncLock LockComandi
+			If StatoLogico = STATO_LOGICO_CLIENT.IDLE Then
 				'ok posso mandare un comando
 				_cr.Esito = CommandResult.ESITO_ENUM.INOLTRATO
 
@@ -509,10 +509,10 @@ Partial Public Class VoyagerClient
 				cmdItem.CR = _cr
 				cmdItem.CMD = cmd
 				'===================================
-				ta.InsertCommand(cmd.ID, cmdItem)
+				PoolComandi.InsertCommand(cmd.ID, cmdItem)
 				'===================================
 				'adesso mandare il messaggio
-				sr.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipRemoveTarget, cmdItem)
+				CodaComandi.AccodaMessaggio(MessaggioEX.AZIONE_MESSAGGIO_ENUM.SEND_COMMAND_RemoteRoboClipRemoveTarget, cmdItem)
 				'===================================
 			Else
 				'errore non posso inviare il messaggio
