@@ -22,7 +22,7 @@ Partial Public NotInheritable Class FinestraPrincipale
         txt_UserWrite.Enabled = True
 
         ' Each property is set independently, so the order of lines within a block carries no
-        ' meaning. When the same control is assigned twice, the last assignment decides its state.
+        ' meaning.
         Control001.Visible = False
         txt_DestinationAddress.Visible = False
         Label97.Visible = False
@@ -34,7 +34,6 @@ Partial Public NotInheritable Class FinestraPrincipale
         lbl_LC_ListaComandi.Visible = False
         lbo_ListaComandi.Visible = False
         lbl_LC_NCmdDisp.Visible = False
-        cb_LC_NCmdDisponibili.Visible = False
         cb_LC_NCmdDisponibili.Visible = False
         btn_LC_Aggiungi.Visible = False
         btn_LC_AggiungiFine.Visible = False
