@@ -22,14 +22,14 @@ Public Class StelleTests
         Return img
     End Function
 
-    <Fact>
-    Public Sub FindsTheStarsOfAnImage()
-        Dim posizioni As PointF() = {New PointF(100, 80), New PointF(250.5, 150), New PointF(320, 220)}
+    ''' <summary>
+    ''' Runs the star finder's steps on the image, in the order the program runs them.
+    ''' </summary>
+    Private Shared Function CercaStelle(img As RawImageSTF) As StarEngineSTF
         Dim motore As New StarEngineSTF
-        Assert.True(motore.SetImage(Cielo(posizioni)))
+        Assert.True(motore.SetImage(img))
         Assert.True(motore.SetBitPerPixel(16))
         Assert.True(motore.GetHistogram, motore.GetLastError)
-        Assert.Equal(400 * 300, motore.Hist.Sum)
         Assert.True(motore.SplitImageAreaInSquare)
         Assert.True(motore.CalculateLocalMeanArea)
         Assert.True(motore.MedianFilterArea)
@@ -37,6 +37,14 @@ Public Class StelleTests
         Assert.True(motore.GetCandidateStarsFromMaximumStored, motore.GetLastError)
         motore.MinimizzaRettangoli()
         Assert.True(motore.GetStarsFromCandidate(StarEngineSTF.ORDER_BY_TYPE.DISTANCE), motore.GetLastError)
+        Return motore
+    End Function
+
+    <Fact>
+    Public Sub FindsTheStarsOfAnImage()
+        Dim posizioni As PointF() = {New PointF(100, 80), New PointF(250.5, 150), New PointF(320, 220)}
+        Dim motore As StarEngineSTF = CercaStelle(Cielo(posizioni))
+        Assert.Equal(400 * 300, motore.Hist.Sum)
 
         Assert.Equal(3, motore.Stelle.Count)
         For Each p As PointF In posizioni
@@ -52,13 +60,7 @@ Public Class StelleTests
         ' Wider than the central 512 px area: the areas start every 96 px from x = 9 and y = 9, so
         ' x = 104 and y = 104 are the last column and row of the first areas.
         Dim posizioni As PointF() = {New PointF(104, 150), New PointF(150, 104), New PointF(600, 150)}
-        Dim motore As New StarEngineSTF
-        Assert.True(motore.SetImage(Cielo(posizioni, 1200)))
-        Assert.True(motore.SetBitPerPixel(16))
-        Assert.True(motore.GetHistogram AndAlso motore.SplitImageAreaInSquare AndAlso motore.CalculateLocalMeanArea AndAlso motore.MedianFilterArea AndAlso motore.FindLocalMaximumArea)
-        Assert.True(motore.GetCandidateStarsFromMaximumStored, motore.GetLastError)
-        motore.MinimizzaRettangoli()
-        Assert.True(motore.GetStarsFromCandidate(StarEngineSTF.ORDER_BY_TYPE.DISTANCE), motore.GetLastError)
+        Dim motore As StarEngineSTF = CercaStelle(Cielo(posizioni, 1200))
 
         Assert.Equal(3, motore.Stelle.Count)
         ' The centroid takes the star's last column and row too, so a round star is centred on its peak.
