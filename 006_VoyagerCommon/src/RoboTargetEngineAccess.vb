@@ -901,6 +901,7 @@ Public Class RoboTargetEngineAccess
             sb.Append(", C_MoonPhaseMin = " & dati.C_MoonPhaseMin)
             sb.Append(", C_MoonPhaseMax = " & dati.C_MoonPhaseMax)
             sb.Append(", C_MoonDistanceDegree = " & Me.NormalizeSQLDouble(dati.C_MoonDistanceDegree))
+            sb.Append(", C_HFDMeanLimit = ?")
             sb.Append(", C_MaxTimeForDay = " & Me.NormalizeSQLDouble(dati.C_MaxTimeForDay))
             sb.Append(", C_AirmassMin = " & Me.NormalizeSQLDouble(dati.C_AirmassMin))
             sb.Append(", C_AirmassMax = " & Me.NormalizeSQLDouble(dati.C_AirmassMax))
@@ -908,6 +909,7 @@ Public Class RoboTargetEngineAccess
             sb.Append(" WHERE Guid = '" & Me.NormalizeSQL(dati.UID) & "'")
 
             Dim cmd As New OleDb.OleDbCommand(sb.ToString, conn)
+            cmd.Parameters.AddWithValue("@C_HFDMeanLimit", dati.C_HFDMeanLimit)
             cmd.ExecuteNonQuery()
             cmd.Dispose()
 
@@ -955,6 +957,7 @@ Public Class RoboTargetEngineAccess
             sb.Append(", C_MoonPhaseMin")
             sb.Append(", C_MoonPhaseMax")
             sb.Append(", C_MoonDistanceDegree")
+            sb.Append(", C_HFDMeanLimit")
             sb.Append(", C_MaxTimeForDay")
             sb.Append(", C_AirmassMin")
             sb.Append(", C_AirmassMax")
@@ -988,6 +991,7 @@ Public Class RoboTargetEngineAccess
             sb.Append(", " & dati.C_MoonPhaseMin)
             sb.Append(", " & dati.C_MoonPhaseMax)
             sb.Append(", " & Me.NormalizeSQLDouble(dati.C_MoonDistanceDegree))
+            sb.Append(", ?")
             sb.Append(", " & dati.C_MaxTimeForDay)
             sb.Append(", " & Me.NormalizeSQLDouble(dati.C_AirmassMin))
             sb.Append(", " & Me.NormalizeSQLDouble(dati.C_AirmassMax))
@@ -995,6 +999,7 @@ Public Class RoboTargetEngineAccess
 
 
             Dim cmd As New OleDb.OleDbCommand(sb.ToString, conn)
+            cmd.Parameters.AddWithValue("@C_HFDMeanLimit", dati.C_HFDMeanLimit)
             cmd.ExecuteNonQuery()
             cmd.Dispose()
 
