@@ -26,13 +26,13 @@ Public Class SesameQueryByID
     Public Shared UrlSesame As String = If(System.Configuration.ConfigurationManager.AppSettings("SesameUrl"), "http://cdsws.u-strasbg.fr/axis/services/Sesame?method=js_sesame_resolver&object=ObjID")
 
     Public Shared Function Search(ByVal objID As String) As Result
-        ' The placeholder ObjID is replaced with the object name exactly as passed in.
+        ' The placeholder ObjID is replaced with the object name, escaped for the query string.
         Dim sesurl As String = UrlSesame
         Dim wbc As New WebClient
         Dim ret As New Result
         Dim sb As New Text.StringBuilder
         Try
-            Dim s As String = sesurl.Replace("ObjID", objID)
+            Dim s As String = sesurl.Replace("ObjID", Uri.EscapeDataString(objID))
             Dim rett As String = wbc.DownloadString(s)
             ret.IsOK = True
             ret.RetString = rett

@@ -315,9 +315,9 @@ Public Class TargetImportClass
                     datoAggiunto.RAString = elem(1).Replace(".", decSeparator).Replace(",", decSeparator).Trim
                     datoAggiunto.DECString = elem(2).Replace(".", decSeparator).Replace(",", decSeparator).Trim
                     datoAggiunto.Order = osservazioniOK + 1
-                    ' CDbl parses with the current culture, unlike the invariant parse used for PA
-                    ' in the semicolon CSV import.
-                    datoAggiunto.PA = CDbl(elem(3).Trim)
+                    ' The '.' becomes the current culture's decimal separator before CDbl, as RA
+                    ' and Dec above, so "12.5" gives 12.5 under any culture.
+                    datoAggiunto.PA = CDbl(elem(3).Replace(".", decSeparator).Trim)
                     listaDati.Add(datoAggiunto)
                     osservazioniOK += 1
                 Catch ex As Exception

@@ -42,9 +42,17 @@ Public Class HelpersTests
         Assert.Equal("NGC 7000; Nord", lista(0).TargetName)
         Assert.Equal("20h58m", lista(0).RAString)
 
-        Assert.Equal(TargetImportClass.RESULT_IMPORT.OK, imp.ImportTelescopiusPanelsFromClipboard("Name,RA,Dec,Pos.An." & vbCrLf & "P1, 10h, +20d, 0" & vbCrLf & "P2, 11h, +21d, 0", lista))
+        ' Pasted under a culture whose decimal mark is a comma.
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Try
+            Assert.Equal(TargetImportClass.RESULT_IMPORT.OK, imp.ImportTelescopiusPanelsFromClipboard("Name,RA,Dec,Pos.An." & vbCrLf & "P1, 10h, +20d, 0" & vbCrLf & "P2, 11h, +21d, 12.5", lista))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
         Assert.Equal({"P1", "P2"}, lista.Select(Function(t) t.TargetName))
         Assert.Equal("11h", lista(1).RAString)
+        Assert.Equal(12.5, lista(1).PA)
 
         Assert.Equal(TargetImportClass.RESULT_IMPORT.OK, imp.ImportTSXMosaicFromClipboard("Session Name" & vbCrLf & "1" & vbTab & "x" & vbTab & "Mos" & vbTab & "1" & vbTab & "10.5" & vbTab & "20.5", lista))
         Assert.Equal("Mos1", lista(0).TargetName)
@@ -89,6 +97,10 @@ Public Class HelpersTests
         Dim tutti As List(Of FilePatternVO) = FilePatternHelper.GetListaPatternAll
         Assert.Equal(tutti.Select(Function(p) p.Name).OrderBy(Function(n) n), tutti.Select(Function(p) p.Name))
         Assert.Equal("", FilePatternHelper.GetContainer(FilePatternHelper.GetDefaultPatternStringCMOSAdvanced, FilePatternHelper.GetPreviewDemoDictionary, c, False))
+        Assert.StartsWith("ISS_DemoSession_M13_Dark_Blue_", c.NomeFile)
+        Assert.EndsWith("_1_Sum", c.NomeFile)
+        Assert.Equal("", FilePatternHelper.GetContainer(FilePatternHelper.GetDefaultPatternStringCCD, FilePatternHelper.GetPreviewDemoDictionary, c, False))
+        Assert.EndsWith("_Q222B_N334A_Sum", c.NomeFile)
     End Sub
 
     Private Shared Function RigaMeteo(Optional nuvole As Char = "1"c) As String
@@ -169,9 +181,9 @@ Public Class HelpersTests
                 Assert.Equal(41.26875, r.DEC)
                 Assert.Equal("M 31", r.FoundID)
                 Assert.Equal("G", r.FoundObjectType)
-                r = SesameQueryByID.Search("Nessuno")
+                r = SesameQueryByID.Search("Nessuno+1 & 2")
                 Assert.False(r.IsOK)
-                Assert.Contains("Nessuno", r.Errore)
+                Assert.Contains("Nessuno+1 & 2", r.Errore)
                 SesameQueryByID.UrlSesame = predefinito
             Finally
                 resolver.Kill()
